@@ -11,7 +11,7 @@ Partial Public Class Form1
     ''' then restores this person's state for the current job from the INI store through lireINI.
     ''' Most keys join group, person and job names with no separator.
     ''' </summary>
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ' Both duration boxes are reset together, and only when TextBox9 is not already at zero,
         ' so they always start from the same zero display.
