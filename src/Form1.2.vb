@@ -78,7 +78,7 @@ Partial Public Class Form1
         If ComboBox1.Items.Count = 0 Or ComboBox2.Items.Count = 0 Then
             MsgBox("Vous devez au moins rentrer une personne et un travail...")
         Else
-            heures.Show()
+            HeuresForm.Show()
         End If
 
 
