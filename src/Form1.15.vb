@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private etatTravail As Dictionary(Of String, Boolean)
+    Private etatTravail As New Dictionary(Of String, Boolean)
 
     Private Sub boutonstarttous()
         If ComboBox1.Items.Count = 0 Or ComboBox2.Items.Count = 0 Then

@@ -69,7 +69,7 @@ Partial Public Class jtravaille
 
         ' Each key is ComboBox8.Text, then the name, then a suffix, with no separator. For
         ' example, "2" and "B" give key "2B_lm" in section [jtravaille].
-        lm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_lm")
+        lm = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_lm")
         ' Only the exact lowercase string "true" checks the box. "True", " true", an empty string
         ' or a missing key all leave it unchecked.
         If lm = "true" Then
@@ -81,56 +81,56 @@ Partial Public Class jtravaille
             CheckBox1.Checked = False
         End If
 
-        lam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_lam")
+        lam = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_lam")
         If lam = "true" Then
             CheckBox2.Checked = True
         Else
             CheckBox2.Checked = False
         End If
 
-        mm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_mm")
+        mm = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_mm")
         If mm = "true" Then
             CheckBox3.Checked = True
         Else
             CheckBox3.Checked = False
         End If
 
-        mam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_mam")
+        mam = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_mam")
         If mam = "true" Then
             CheckBox4.Checked = True
         Else
             CheckBox4.Checked = False
         End If
 
-        mem = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_mem")
+        mem = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_mem")
         If mem = "true" Then
             CheckBox5.Checked = True
         Else
             CheckBox5.Checked = False
         End If
 
-        meam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_meam")
+        meam = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_meam")
         If meam = "true" Then
             CheckBox6.Checked = True
         Else
             CheckBox6.Checked = False
         End If
 
-        jm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_jm")
+        jm = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_jm")
         If jm = "true" Then
             CheckBox7.Checked = True
         Else
             CheckBox7.Checked = False
         End If
 
-        jam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_jam")
+        jam = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_jam")
         If jam = "true" Then
             CheckBox8.Checked = True
         Else
             CheckBox8.Checked = False
         End If
 
-        vm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_vm")
+        vm = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_vm")
         If vm = "true" Then
             CheckBox9.Checked = True
         Else
@@ -138,34 +138,34 @@ Partial Public Class jtravaille
         End If
 
 
-        vam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_vam")
+        vam = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_vam")
         If vam = "true" Then
             CheckBox10.Checked = True
         Else
             CheckBox10.Checked = False
         End If
 
-        sm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_sm")
+        sm = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_sm")
         If sm = "true" Then
             CheckBox11.Checked = True
         Else
             CheckBox11.Checked = False
         End If
 
-        sam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_sam")
+        sam = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_sam")
         If sam = "true" Then
             CheckBox12.Checked = True
         Else
             CheckBox12.Checked = False
         End If
-        dm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_dm")
+        dm = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_dm")
         If dm = "true" Then
             CheckBox13.Checked = True
         Else
             CheckBox13.Checked = False
         End If
 
-        dam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_dam")
+        dam = lireINI("jtravaille", Form1.ComboBox8.Text & nom & "_dam")
         If dam = "true" Then
             CheckBox14.Checked = True
         Else
@@ -316,66 +316,66 @@ Partial Public Class jtravaille
         key = Form1.ComboBox8.Text & personneSelectionnee & "_lm"
 
         ' Mettre à jour les CheckBox
-        CheckBox1.Checked = INIHelper.lireINI("jtravaille", key).Trim().Equals("true", StringComparison.OrdinalIgnoreCase)
+        CheckBox1.Checked = lireINI("jtravaille", key).Trim().Equals("true", StringComparison.OrdinalIgnoreCase)
 
 
-        lm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_lm")
+        lm = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_lm")
         If lm = "true" Then
             CheckBox1.Checked = True
         Else
             CheckBox1.Checked = False
         End If
 
-        lam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_lam")
+        lam = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_lam")
         If lam = "true" Then
             CheckBox2.Checked = True
         Else
             CheckBox2.Checked = False
         End If
 
-        mm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_mm")
+        mm = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_mm")
         If mm = "true" Then
             CheckBox3.Checked = True
         Else
             CheckBox3.Checked = False
         End If
 
-        mam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_mam")
+        mam = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_mam")
         If mam = "true" Then
             CheckBox4.Checked = True
         Else
             CheckBox4.Checked = False
         End If
 
-        mem = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_mem")
+        mem = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_mem")
         If mem = "true" Then
             CheckBox5.Checked = True
         Else
             CheckBox5.Checked = False
         End If
 
-        meam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_meam")
+        meam = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_meam")
         If meam = "true" Then
             CheckBox6.Checked = True
         Else
             CheckBox6.Checked = False
         End If
 
-        jm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_jm")
+        jm = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_jm")
         If jm = "true" Then
             CheckBox7.Checked = True
         Else
             CheckBox7.Checked = False
         End If
 
-        jam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_jam")
+        jam = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_jam")
         If jam = "true" Then
             CheckBox8.Checked = True
         Else
             CheckBox8.Checked = False
         End If
 
-        vm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_vm")
+        vm = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_vm")
         If vm = "true" Then
             CheckBox9.Checked = True
         Else
@@ -383,34 +383,34 @@ Partial Public Class jtravaille
         End If
 
 
-        vam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_vam")
+        vam = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_vam")
         If vam = "true" Then
             CheckBox10.Checked = True
         Else
             CheckBox10.Checked = False
         End If
 
-        sm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_sm")
+        sm = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_sm")
         If sm = "true" Then
             CheckBox11.Checked = True
         Else
             CheckBox11.Checked = False
         End If
 
-        sam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_sam")
+        sam = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_sam")
         If sam = "true" Then
             CheckBox12.Checked = True
         Else
             CheckBox12.Checked = False
         End If
-        dm = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_dm")
+        dm = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_dm")
         If dm = "true" Then
             CheckBox13.Checked = True
         Else
             CheckBox13.Checked = False
         End If
 
-        dam = INIHelper.lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_dam")
+        dam = lireINI("jtravaille", Form1.ComboBox8.Text & personneSelectionnee & "_dam")
         If dam = "true" Then
             CheckBox14.Checked = True
         Else
