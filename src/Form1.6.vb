@@ -290,7 +290,7 @@ Partial Public Class Form1
                 ' What remains, times 60, is the hour digit.
                 hr2 = Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - j22) * 60)
                 min2 = Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - hr2) * 60)
-                sec2 = Int(Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60)
+                sec2 = Int(Int((((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60))
 
                 ' Int rounds toward negative infinity, so a result just below zero comes out as
                 ' -1. This maps that case to 0.
@@ -390,7 +390,7 @@ Partial Public Class Form1
                     End If
                     hr2 = Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - j22) * 60)
                     min2 = Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - hr2) * 60)
-                    sec2 = Int(Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60)
+                    sec2 = Int(Int((((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60))
 
                     If sec2 = -1 Then
                         sec2 = 0
@@ -425,7 +425,7 @@ Partial Public Class Form1
                         End If
                         hr2 = Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - j22) * 60)
                         min2 = Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - hr2) * 60)
-                        sec2 = Int(Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60)
+                        sec2 = Int(Int((((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60))
 
                         If sec2 = -1 Then
                             sec2 = 0
@@ -525,7 +525,7 @@ Partial Public Class Form1
                 End If
                 hr2 = Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - j22) * 60)
                 min2 = Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - hr2) * 60)
-                sec2 = Int(Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60)
+                sec2 = Int(Int((((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60))
 
                 If sec2 = -1 Then
                     sec2 = 0
@@ -622,7 +622,7 @@ Partial Public Class Form1
                     End If
                     hr2 = Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - j22) * 60)
                     min2 = Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - hr2) * 60)
-                    sec2 = Int(Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60)
+                    sec2 = Int(Int((((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60))
 
                     If sec2 = -1 Then
                         sec2 = 0
@@ -656,7 +656,7 @@ Partial Public Class Form1
                         End If
                         hr2 = Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - j22) * 60)
                         min2 = Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - hr2) * 60)
-                        sec2 = Int(Int(((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60)
+                        sec2 = Int(Int((((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60 - Int((((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60 - Int(((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60 - Int((temps / (60 * 60 * 60 * 60 * 60) - mois2) * 60)) * 60)) * 60)) * 60 - min2) * 60))
 
                         If sec2 = -1 Then
                             sec2 = 0
