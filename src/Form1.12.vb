@@ -38,10 +38,10 @@ Partial Public Class Form1
             End If
         End If
         ' Both flags are written on every change, whether the button was checked or unchecked.
-        ' They are keyed by ComboBox8 plus "coeff", and whichever of the two handlers runs last
-        ' decides the stored pair.
-        ecrireINI("coefficient155", ComboBox8.Text & "coeff", False)
-        ecrireINI("coefficient120", ComboBox8.Text & "coeff", True)
+        ' They are keyed "coeff", the key Form1_Load reads back, and whichever of the two handlers
+        ' runs last decides the stored pair.
+        ecrireINI("coefficient155", "coeff", False)
+        ecrireINI("coefficient120", "coeff", True)
     End Sub
 
 
@@ -384,8 +384,8 @@ Partial Public Class Form1
             End If
         End If
         ' Here coefficient155 is stored True and coefficient120 False, on check and uncheck alike.
-        ecrireINI("coefficient155", ComboBox8.Text & "coeff", True)
-        ecrireINI("coefficient120", ComboBox8.Text & "coeff", False)
+        ecrireINI("coefficient155", "coeff", True)
+        ecrireINI("coefficient120", "coeff", False)
     End Sub
 
 End Class

@@ -202,9 +202,7 @@ Partial Public Class Form1
             ' The key is group, person and job in a row, e.g. "A", "P", "J" gives "APJ".
             Dim htot1 As String = lireINI("htot1", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
             Label3.Text = htot1
-            ' This key repeats the group name, e.g. "AAPJ". The heured4 and dated2 keys below are
-            ' built the same way.
-            Dim htot2 As String = lireINI("htot2", ComboBox8.Text & ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
+            Dim htot2 As String = lireINI("htot2", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
             TextBox5.Text = htot2
 
             Dim heured1 As String = lireINI("heured1", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
@@ -213,12 +211,12 @@ Partial Public Class Form1
             TextBox2.Text = heured2
             Dim heured3 As String = lireINI("heured3", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
             TextBox6.Text = heured3
-            Dim heured4 As String = lireINI("heured4", ComboBox8.Text & ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
+            Dim heured4 As String = lireINI("heured4", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
             TextBox7.Text = heured4
 
             Dim dated1 As String = lireINI("dated1", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
             TextBox3.Text = dated1
-            Dim dated2 As String = lireINI("dated2", ComboBox8.Text & ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
+            Dim dated2 As String = lireINI("dated2", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
             TextBox4.Text = dated2
 
             ' Keyed by group and job only, so this value is shared by every person in the group.

@@ -22,7 +22,7 @@ Partial Public Class Form1
 
         Dim htotal As String = lireINI("htot1", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
         Label3.Text = htotal
-        Dim htot2 As String = lireINI("htot2", ComboBox8.Text + ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
+        Dim htot2 As String = lireINI("htot2", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
         TextBox5.Text = htot2
         Dim lireheure1 = lireINI("heured1", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
         TextBox1.Text = lireheure1
