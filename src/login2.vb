@@ -1,8 +1,9 @@
-' Remplaçant de l'écran de connexion : la connexion n'est pas reconstruite ici. La fenêtre ne
-' demande aucun mot de passe, ne vérifie aucune clé et ne débloque rien ; elle se ferme seulement.
+' Remplaçant de l'écran de connexion : la connexion n'est pas reconstruite ici. La fenêtre est celle
+' de login1 ; elle ne demande aucun mot de passe, ne vérifie aucune clé et ne débloque rien.
 Public Class login2
+    Inherits login1
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Me.Close()
+    Public Sub New()
+        Text = "Connexion 2"
     End Sub
 End Class
