@@ -48,12 +48,36 @@ Partial Public Class Form1
             ' alphabetical order, not file order.
             ComboBox8.Sorted = True
         End Using
+        ' Read before ChargerGroupes, which selects the first group and saves its index over this one.
+        Dim derniergrpSTR As String = lireINI("DernierGroupesSelect", "General2")
         ChargerGroupes()
 
         If ComboBox8.Items.Count > 0 Then
             ' This selection must come before the employee file is chosen, because that file name
             ' is built from ComboBox8.Text just below.
             ComboBox8.SelectedIndex = lireINI("DernierGroupesSelect", "General2")
+        End If
+        '' #############################  charger le dernier groupes selectioné . . .
+        Dim nombre As Integer
+        ' The saved group index is applied here, parsed and range checked, before its employees are
+        ' loaded. A non-number or an index past the end falls back to the first group, and an empty
+        ' list leaves no selection.
+        If Integer.TryParse(derniergrpSTR, nombre) Then
+            ' La conversion en Integer a réussi, utilisez "nombre" dans votre code
+            Dim indexDernierGroupe As Integer = nombre
+            If indexDernierGroupe >= 0 AndAlso indexDernierGroupe < ComboBox8.Items.Count Then
+                ComboBox8.SelectedIndex = indexDernierGroupe
+            Else
+                If ComboBox8.Items.Count > 0 Then
+                    ComboBox8.SelectedIndex = 0
+                End If
+            End If
+
+        Else
+            '"La conversion en Integer a échoué, gérez l'erreur ou effectuez d'autres actions
+            If ComboBox8.Items.Count > 0 Then
+                ComboBox8.SelectedIndex = 0
+            End If
         End If
 
         '####################charger employés du groupe séléctionné
@@ -83,30 +107,6 @@ Partial Public Class Form1
             ComboBox2.SelectedIndex = lireINI("DernierePersonSelect", "General")
         End If
 
-        '' #############################  charger le dernier groupes selectioné . . .
-       
-        Dim derniergrpSTR As String = lireINI("DernierGroupesSelect", "General2")
-        Dim nombre As Integer
-        ' The group index is applied again, this time parsed and range checked. A non-number or an
-        ' index past the end falls back to the first group, and an empty list leaves no selection.
-        ' The employees above are not reloaded here.
-        If Integer.TryParse(derniergrpSTR, nombre) Then
-            ' La conversion en Integer a réussi, utilisez "nombre" dans votre code
-            Dim indexDernierGroupe As Integer = nombre
-            If indexDernierGroupe >= 0 AndAlso indexDernierGroupe < ComboBox8.Items.Count Then
-                ComboBox8.SelectedIndex = indexDernierGroupe
-            Else
-                If ComboBox8.Items.Count > 0 Then
-                    ComboBox8.SelectedIndex = 0
-                End If
-            End If
-
-        Else
-            '"La conversion en Integer a échoué, gérez l'erreur ou effectuez d'autres actions
-            If ComboBox8.Items.Count > 0 Then
-                ComboBox8.SelectedIndex = 0
-            End If
-        End If
 
 
         ' The timer starts before the guard below, so it runs even when the method exits early.

@@ -27,6 +27,19 @@ Public Class TravauxTests
     End Sub
 
     <Fact>
+    Public Sub Demarrage_restaure_le_dernier_groupe_et_la_personne_choisie_dans_ce_groupe()
+        Donnees(Ini("[DernierGroupesSelect]", "General2=1").Replace("General=0", "General=1"), "Atelier" & vbLf & "Bureau" & vbLf)
+        File.WriteAllText("Bureauemployes.txt", "Denis" & vbLf & "Emma" & vbLf)
+        File.WriteAllText("Bureautravaux.txt", "Saisie" & vbLf)
+        SurFil(Sub()
+                   Dim f = Ouvrir()
+                   Assert.Equal("Bureau", f.ComboBox8.Text)
+                   Assert.Equal({"Denis", "Emma"}, f.ComboBox2.Items.Cast(Of String)())
+                   Assert.Equal("Emma", f.ComboBox2.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Demarrage_nettoie_groupes_txt_et_efface_les_donnees_du_groupe_retire()
         Donnees(Ini("[htot1]", "Ancien AliceMontage=01:00:00", "AtelierAliceMontage=02:00:00"), "Atelier" & vbLf & "Ancien " & vbLf)
         File.WriteAllText("Ancien employes.txt", "Alice" & vbLf)
