@@ -213,7 +213,7 @@ Partial Public Class Form1
         ' 1. Liste des groupes réels dans groupes.txt
         Dim groupesValides As New List(Of String)()
         If File.Exists(groupesPath) Then
-            groupesValides = File.ReadAllLines(groupesPath).Select(Function(l) l.Trim()).Where(Function(l) l <> "").ToList()
+            groupesValides = File.ReadAllLines(groupesPath).Select(Function(l) l.TrimEnd()).Where(Function(l) l <> "").ToList()
         End If
 
         ' Si pas de groupes, pas de nettoyage
@@ -223,7 +223,8 @@ Partial Public Class Form1
         ' 2. Trouver les obsolètes du combo (ceux absents du fichier .txt)
         Dim groupesObsoletes As New List(Of String)()
         For Each grp As Object In ComboBox8.Items
-            ' Matching is exact and case-sensitive against the trimmed lines of groupes.txt.
+            ' Matching is exact and case-sensitive against the lines of groupes.txt without their
+            ' trailing spaces, the names ChargerGroupes keeps (a leading space stays in the name).
             If Not groupesValides.Contains(CStr(grp)) Then
                 groupesObsoletes.Add(CStr(grp))
             End If
@@ -232,9 +233,9 @@ Partial Public Class Form1
 
         ' 3. Nettoyer badgeuse.ini
         If File.Exists(iniPath) Then
-            ' Only lines inside these sections are filtered. Any line containing an obsolete crew
-            ' name as a substring is dropped, so crew "A" removes every line in these sections
-            ' that contains "A". Section headers are always kept.
+            ' Only lines inside these sections are filtered. A line is dropped when its key starts
+            ' with an obsolete crew name and not with a valid crew name that extends it, so
+            ' removing "A 1" keeps the keys of "A 12". Section headers are always kept.
             Dim inis As String() = New String() {"[heuresjournaliere]", "[jfv]", "[jtravaille]", "[heurestr]", "[htot2]", "[htot1]", "[boutonstop]", "[heured1]", "[heured2]", "[heured3]", "[heured4]", "[dated1]", "[dated2]", "[notes]", "[heured1d]", "[coefficient155]", "[coefficient120]"}
             Dim lines As List(Of String) = File.ReadAllLines(iniPath).ToList()
             Dim out As New List(Of String)
@@ -246,8 +247,9 @@ Partial Public Class Form1
                     out.Add(l)
                 Else
                     If inis.Contains(inSection) Then
-                        ' Ne pas écrire la ligne si elle contient un mot obsolète
-                        If groupesObsoletes.Any(Function(g) trimmed.Contains(g)) Then
+                        ' Ne pas écrire la ligne si sa clé commence par un groupe obsolète
+                        If groupesObsoletes.Any(Function(g) trimmed.StartsWith(g.TrimStart()) AndAlso
+                            Not groupesValides.Any(Function(v) v.StartsWith(g) AndAlso trimmed.StartsWith(v.TrimStart()))) Then
                             Continue For
                         End If
                     End If
@@ -284,9 +286,9 @@ Partial Public Class Form1
             Dim fname As String = Path.GetFileName(fichier).ToLower()
             ' Ne pas toucher aux fichiers globaux
             If fname = "employes.txt" OrElse fname = "travauxencours.txt" Then Continue For
-            ' Nettoyer seulement les fichiers "Employes_Groupe_X.txt" et "Travaux_Groupe_X.txt" pour les groupes obsolètes
+            ' Nettoyer seulement les fichiers "<groupe>employes.txt" et "<groupe>travaux.txt" des groupes obsolètes
             For Each grp As String In groupesObsoletes
-                If (fname.Contains("employes") OrElse fname.Contains("travaux")) AndAlso fname.Contains(grp.ToLower()) Then
+                If fname = grp.ToLower() & "employes.txt" OrElse fname = grp.ToLower() & "travaux.txt" Then
                     Try
                         File.Delete(fichier)
                     Catch ex As Exception

@@ -81,7 +81,8 @@ Partial Public Class Form1
         End If
 
         '####################charger employés du groupe séléctionné
-        Dim nomgrp As String = ComboBox8.Text.Trim
+        ' Only trailing spaces are left out, as in ChargerGroupes: a leading space is part of the name.
+        Dim nomgrp As String = ComboBox8.Text.TrimEnd
         Dim folder As String = Application.StartupPath
         ' The file name is the group name glued to the suffix, e.g. group "Atelier" gives
         ' "Atelieremployes.txt".
@@ -89,9 +90,8 @@ Partial Public Class Form1
         Dim employesPath As String = Path.Combine(folder, relativePath)
 
         ComboBox2.Items.Clear()
-        ' The reader opens the relative name, not employesPath, so it resolves against the working
-        ' directory like groupes.txt.
-        Using reader As StreamReader = New StreamReader(relativePath)
+        ' The file is read from the startup folder, where ComboBox8_SelectedIndexChanged creates it.
+        Using reader As StreamReader = New StreamReader(employesPath)
             While (reader.EndOfStream = False)
                 Dim ligne As String = reader.ReadLine
                 If ligne <> "" Then
@@ -123,10 +123,9 @@ Partial Public Class Form1
             '###################### C'est ici que je dois demander (la 1ere fois) le groupe en cours et la page à ouvrir (voir rubriques groupes. )
 
             ComboBox1.Items.Clear() 'ActuPTM
-            Dim nomgroupe As String = ComboBox8.Text.Trim
+            Dim nomgroupe As String = ComboBox8.Text.TrimEnd
             Dim folder_ As String = Application.StartupPath
-            ' Jobs file for the group, e.g. "Ateliertravaux.txt", also opened by its relative
-            ' name.
+            ' Jobs file for the group, e.g. "Ateliertravaux.txt", also read from the startup folder.
             Dim relativePath_ As String = nomgroupe & "travaux.txt"
             Dim travauxPath As String = Path.Combine(folder_, relativePath_)
 
@@ -134,7 +133,7 @@ Partial Public Class Form1
             ' Ouvrez le fichier texte pour la lecture
 
 
-            Dim reader As StreamReader = New StreamReader(relativePath_)
+            Dim reader As StreamReader = New StreamReader(travauxPath)
             ' Peek returns -1 at end of stream, which ends the loop.
             While (reader.Peek = -1) = False
                 Dim ligne As String = reader.ReadLine()
@@ -151,7 +150,7 @@ Partial Public Class Form1
 
             ' The same job file is read a second time for ComboBox3, which unlike ComboBox1 is
             ' sorted.
-            Dim reader2 As StreamReader = New StreamReader(relativePath_)
+            Dim reader2 As StreamReader = New StreamReader(travauxPath)
             While (reader2.Peek = -1) = False
                 Dim ligne As String = reader2.ReadLine()
                 If Not ligne = "" Then

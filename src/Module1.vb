@@ -34,8 +34,8 @@ Module Module1
         Return Path.Combine(Application.StartupPath, "badgeuse.ini")
     End Function
 
-    ' Numéro de la ligne "cle=valeur" de [section], ou -1. fin reçoit la ligne où la section se termine
-    ' (-1 si la section n'existe pas).
+    ' Numéro de la ligne "cle=valeur" de [section], ou -1 ; les clés se comparent sans leurs espaces
+    ' autour. fin reçoit la ligne où la section se termine (-1 si la section n'existe pas).
     Private Function chercherCle(lignes As List(Of String), section As String, cle As String, ByRef fin As Integer) As Integer
         Dim dansSection As Boolean = False
         fin = -1
@@ -47,7 +47,7 @@ Module Module1
                 If dansSection Then fin = i + 1
             ElseIf dansSection Then
                 Dim egal As Integer = ligne.IndexOf("="c)
-                If egal > 0 AndAlso String.Equals(ligne.Substring(0, egal).Trim(), cle, StringComparison.OrdinalIgnoreCase) Then Return i
+                If egal > 0 AndAlso String.Equals(ligne.Substring(0, egal).Trim(), cle.Trim(), StringComparison.OrdinalIgnoreCase) Then Return i
                 If ligne <> "" Then fin = i + 1
             End If
         Next

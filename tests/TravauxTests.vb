@@ -41,15 +41,23 @@ Public Class TravauxTests
 
     <Fact>
     Public Sub Demarrage_nettoie_groupes_txt_et_efface_les_donnees_du_groupe_retire()
-        Donnees(Ini("[htot1]", "Ancien AliceMontage=01:00:00", "AtelierAliceMontage=02:00:00"), "Atelier" & vbLf & "Ancien " & vbLf)
+        Donnees(Ini("[htot1]", "Ancien AliceMontage=01:00:00", "AtelierAliceMontage=02:00:00", "Ancien 2AliceMontage=03:00:00", " BureauDenisSaisie=04:00:00"),
+                "Atelier" & vbLf & "Ancien " & vbLf & "Ancien 2" & vbLf & " Bureau" & vbLf)
         File.WriteAllText("Ancien employes.txt", "Alice" & vbLf)
+        File.WriteAllText("Ancien 2employes.txt", "Alice" & vbLf)
+        File.WriteAllText(" Bureauemployes.txt", "Denis" & vbLf)
         SurFil(Sub()
                    Ouvrir()
                    Assert.Contains("Vous avez tapé des caractères interdits ou des espaces à la fin des lignes, le fichier a été nettoyé.", Messages)
-                   Assert.Equal({"Atelier", "Ancien"}, File.ReadAllLines("groupes.txt"))
+                   Assert.Equal({"Atelier", "Ancien", "Ancien 2", " Bureau"}, File.ReadAllLines("groupes.txt"))
                    Assert.False(File.Exists("Ancien employes.txt"))
                    Assert.Equal("", Lire("htot1", "Ancien AliceMontage"))
                    Assert.Equal("02:00:00", Lire("htot1", "AtelierAliceMontage"))
+                   ' Un groupe dont le nom prolonge celui du groupe retiré, ou commence par une espace, garde ses données.
+                   Assert.Equal("Denis", File.ReadAllText(" Bureauemployes.txt").Trim())
+                   Assert.True(File.Exists("Ancien 2employes.txt"))
+                   Assert.Equal("03:00:00", Lire("htot1", "Ancien 2AliceMontage"))
+                   Assert.Equal("04:00:00", Lire("htot1", " BureauDenisSaisie"))
                End Sub)
     End Sub
 
