@@ -103,8 +103,11 @@ Partial Public Class Form1
 
 
         If ComboBox2.Items.Count > 0 Then
-            ' The saved person index also refers to the sorted order of ComboBox2.
-            ComboBox2.SelectedIndex = lireINI("DernierePersonSelect", "General")
+            ' The saved person index also refers to the sorted order of ComboBox2. A missing index,
+            ' or one past the end of the list, falls back to the first person.
+            Dim personne As Integer
+            If Not Integer.TryParse(lireINI("DernierePersonSelect", "General"), personne) OrElse personne < 0 OrElse personne >= ComboBox2.Items.Count Then personne = 0
+            ComboBox2.SelectedIndex = personne
         End If
 
 
@@ -520,11 +523,12 @@ Partial Public Class Form1
             Dim coefficient120 As String = lireINI("coefficient120", "coeff")
 
             ' The stored text is converted to Boolean implicitly, so it must read True/False or a
-            ' number. If both flags are set, RadioButton2 is applied last.
-            If coefficient155 Then
+            ' number; a flag never saved is empty and leaves its button as it is. If both flags
+            ' are set, RadioButton2 is applied last.
+            If coefficient155 <> "" AndAlso coefficient155 Then
                 RadioButton1.Checked = True
             End If
-            If coefficient120 Then
+            If coefficient120 <> "" AndAlso coefficient120 Then
                 RadioButton2.Checked = True
             End If
 

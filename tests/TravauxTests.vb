@@ -27,6 +27,16 @@ Public Class TravauxTests
     End Sub
 
     <Fact>
+    Public Sub Demarrage_sans_bareme_enregistre_et_avec_un_index_de_personne_hors_liste_choisit_la_premiere()
+        Donnees("[DernierePersonSelect]" & vbLf & "General=5" & vbLf)
+        SurFil(Sub()
+                   Dim f = Ouvrir()
+                   Assert.Equal("Alice", f.ComboBox2.Text)
+                   Assert.Equal("Montage", f.ComboBox1.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Demarrage_restaure_le_dernier_groupe_et_la_personne_choisie_dans_ce_groupe()
         Donnees(Ini("[DernierGroupesSelect]", "General2=1").Replace("General=0", "General=1"), "Atelier" & vbLf & "Bureau" & vbLf)
         File.WriteAllText("Bureauemployes.txt", "Denis" & vbLf & "Emma" & vbLf)
