@@ -596,7 +596,7 @@ Partial Public Class Form1
                         ComboBox5.Items.Add(CStr(DateAdd(DateInterval.Day, nb_jour2, dateStart)))
 
                     Next
-                    Dim n As Integer = 0
+                    Dim n As Long = 0
                     Dim nn As Integer
                     For i As Integer = 0 To ComboBox4.Items.Count - 1
                         ' Indexes 1 to Count-2 skip the first and last dates, whose holiday status
@@ -605,15 +605,14 @@ Partial Public Class Form1
                         ' are checked. A date listed twice in the holiday list is counted twice.
                         For nn = 1 To ComboBox5.Items.Count - 2
                             If ComboBox5.Items(nn) = ComboBox4.Items(i) Then
-                                n = n + 1
+                                n = n + heuresDuJour(CDate(ComboBox5.Items(nn))).Ticks
                             End If
 
                         Next
                     Next
-                    ' Each inner holiday removes one full day of morning plus afternoon slots,
-                    ' whatever that weekday's working flags say. With 7:45 per day and n = 2,
-                    ' 15:30 is subtracted.
-                    Dim heurejf As Object = TimeSpan.FromTicks(htotmapm.Ticks * n)
+                    ' Each inner holiday removes the morning and afternoon slots that its weekday's
+                    ' working flags counted above, so a holiday on a day not worked removes nothing.
+                    Dim heurejf As Object = TimeSpan.FromTicks(n)
 
 
                     'TRAITEMENT DES JOURS FERIE

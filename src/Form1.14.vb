@@ -698,7 +698,7 @@ Partial Public Class Form1
                         ComboBox5.Items.Add(CStr(DateAdd(DateInterval.Day, i, debut)))
                     Next
 
-                    Dim ferier As Integer = 0
+                    Dim ferier As Long = 0
                     For j = 0 To ComboBox4.Items.Count - 1
 
                         ' Starts at 1 and stops at Count - 2, so the first and last dates are
@@ -708,7 +708,7 @@ Partial Public Class Form1
                         For i As Integer = 1 To ComboBox5.Items.Count - 2
 
                             If ComboBox5.Items(i) = ComboBox4.Items(j) Then
-                                ferier = ferier + 1
+                                ferier = ferier + heuresDuJour(CDate(ComboBox5.Items(i))).Ticks
                             End If
 
                         Next i
@@ -716,10 +716,9 @@ Partial Public Class Form1
 
                     'heures fériés
                     Dim hferiesapm As New TimeSpan
-                    ' Each holiday strictly inside the span removes one full scheduled day
-                    ' (htotmapm), whatever that weekday's working flags are. Example: two such
-                    ' holidays with a 7:30 day deduct 15:00.
-                    hferiesapm = TimeSpan.FromTicks(htotmapm.Ticks * ferier)
+                    ' Each holiday strictly inside the span removes the hours its weekday's working
+                    ' flags counted (heuresDuJour), so a holiday on a day not worked removes nothing.
+                    hferiesapm = TimeSpan.FromTicks(ferier)
 
                     Dim t6 As Integer
                     Dim t7 As Integer

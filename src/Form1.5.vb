@@ -758,20 +758,20 @@ Partial Public Class Form1
                         Next
 
 
-                        Dim nbjf As Integer = 0
+                        Dim nbjf As Long = 0
 
                         For i As Integer = 0 To ComboBox4.Items.Count - 1
 
                             ' Only the inner dates of the span are checked (j from 1 to Count-2).
                             ' The first and last days are handled by partimatin and
-                            ' partiapareilmidi instead. Each match here removes one full scheduled
-                            ' day (htotmapm) from the result. A date listed twice in ComboBox4 is
-                            ' counted twice.
+                            ' partiapareilmidi instead. Each match here removes the hours its
+                            ' weekday counts (heuresDuJour) from the result. A date listed twice in
+                            ' ComboBox4 is counted twice.
                             For j As Integer = 1 To ComboBox5.Items.Count - 2
 
                                 If ComboBox5.Items(j) = ComboBox4.Items(i) Then
 
-                                    nbjf = nbjf + 1
+                                    nbjf = nbjf + heuresDuJour(CDate(ComboBox5.Items(j))).Ticks
 
                                 End If
 
@@ -782,7 +782,7 @@ Partial Public Class Form1
                         ' Declared without a type, so this is Object holding a TimeSpan, and the
                         ' subtraction from it below is resolved at run time.
                         Dim textenomdujour
-                        textenomdujour = TimeSpan.FromTicks(htotmapm.Ticks * nbjf)
+                        textenomdujour = TimeSpan.FromTicks(nbjf)
 
 
                         Dim partimatin As Integer

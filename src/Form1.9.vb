@@ -569,20 +569,20 @@ Partial Public Class Form1
                     ComboBox5.Items.Add(CStr(DateAdd(DateInterval.Day, jour, dateS)))
                 Next
 
-                Dim nombreexception As Integer
+                Dim nombreexception As Long
 
                 nombreexception = 0
                 For i As Integer = 0 To ComboBox4.Items.Count - 1
                     For k As Integer = 1 To ComboBox5.Items.Count - 2
                         If ComboBox5.Items(k) = ComboBox4.Items(i) Then
 
-                            nombreexception += 1
+                            nombreexception += heuresDuJour(CDate(ComboBox5.Items(k))).Ticks
                         End If
                     Next
                 Next
 
 
-                exceptionhapm = TimeSpan.FromTicks(htotmapm.Ticks * nombreexception)
+                exceptionhapm = TimeSpan.FromTicks(nombreexception)
 
                 Dim id1 As Integer
                 Dim id2 As Integer

@@ -26,6 +26,14 @@ Module Module1
     Public lmt, lamt, mmt, mamt, memt, meamt, jmt, jamt, vmt, vamt, smt, samt, dmt, damt As Integer
     Public nlundi, nmardi, nmercredi, njeudi, nvendredi, nsamedi, ndimanche As Integer
 
+    ' Heures que l'horaire compte pour ce jour : le matin et l'après-midi, s'ils sont travaillés
+    ' ce jour de la semaine (drapeaux lus dans [jtravaille]).
+    Public Function heuresDuJour(jour As Date) As TimeSpan
+        Dim travailles() As Integer = {dmt, damt, lmt, lamt, mmt, mamt, memt, meamt, jmt, jamt, vmt, vamt, smt, samt}
+        Dim i As Integer = 2 * jour.DayOfWeek
+        Return TimeSpan.FromTicks(heurem.Ticks * travailles(i) + heureapm.Ticks * travailles(i + 1))
+    End Function
+
     Public notemax As String
 
     '*****   Fichier INI   *****

@@ -72,17 +72,25 @@ Public Class ReglesTests
 
     <Fact>
     Public Sub Stop_sur_plusieurs_jours_retire_les_conges_et_les_demi_journees_non_travaillees()
-        Dim avantHier = Date.Today.AddDays(-2), hier = Date.Today.AddDays(-1)
-        Donnees(IniDepart & "[heurestr]" & vbLf & "AtelierMontage=000.03:00:00" & vbLf & "[jfv]" & vbLf & "AtelierAlice_1=" & hier.ToString("dd/MM/yyyy") & vbLf)
+        Dim debut = Date.Today.AddDays(-3), avantHier = Date.Today.AddDays(-2), hier = Date.Today.AddDays(-1)
+        Donnees(IniDepart & "[heurestr]" & vbLf & "AtelierMontage=000.03:00:00" & vbLf & "[jfv]" & vbLf &
+                "AtelierAlice_1=" & avantHier.ToString("dd/MM/yyyy") & vbLf & "AtelierAlice_2=" & hier.ToString("dd/MM/yyyy") & vbLf)
         Horaires("Alice", "08:00:00", "10:00:00", "10:15:00", "12:00:00", "13:00:00", "14:00:00", "14:00:00", "14:00:00")
         Jours("Alice", "false", DemiJournees)
-        Jours("Alice", "true", DemiJourneesDu(avantHier)(0))
+        Jours("Alice", "true", DemiJourneesDu(debut)(0))
         Jours("Alice", "true", DemiJourneesDu(hier))
         SurFil(Sub()
-                   Dim f = Demarrer(avantHier, "09:00:00")
+                   Dim f = Demarrer(debut, "09:00:00")
                    Cliquer(f.Button1)
-                   ' Premier jour : 09:00-10:00 et 10:15-12:00, après-midi non travaillé ; hier en congé ; aujourd'hui non travaillé.
+                   ' Premier jour : 09:00-10:00 et 10:15-12:00, après-midi non travaillé ; avant-hier, non travaillé,
+                   ' et hier en congé ne retirent que ce qu'ils auraient compté ; aujourd'hui non travaillé.
                    Assert.Equal("02:45:00", f.Label3.Text)
+                   ' Le même départ arrêté par Stop tous ajoute autant au total.
+                   Cliquer(f.Button1)
+                   f.TextBox3.Text = debut.ToString("dd/MM/yyyy")
+                   f.TextBox6.Text = "09:00:00"
+                   Cliquer(f.Button14)
+                   Assert.Equal("05:30:00", Lire("htot1", "AtelierAliceMontage"))
                End Sub)
     End Sub
 
