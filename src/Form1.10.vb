@@ -56,11 +56,14 @@ Partial Public Class Form1
             ' Today's date is written as dd/MM/yyyy. The end-date holiday check compares holiday
             ' entries with this text, so those entries must use the same form to match.
             TextBox4.Text = Date.Now.ToString("dd/MM/yyyy")
-            ' Only the exact text "vrai" sets heure2 to the current time. The key is the same
-            ' ComboBox8, ComboBox2 and ComboBox1 combination used for htot2.
+            ' Only the exact text "vrai" sets heure2 to the current time; otherwise the job is
+            ' stopped and heure2 is its stop time. The key is the same ComboBox8, ComboBox2 and
+            ' ComboBox1 combination used for htot2.
             Dim bt As String = lireINI("boutonstop", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
             If bt = "vrai" Then
                 heure2 = TimeSpan.Parse(Date.Now.ToString("HH:mm:ss"))
+            Else
+                heure2 = TimeSpan.Parse(TextBox7.Text)
             End If
             ' Writing "00:00:00" when the entry is missing lets the Parse below succeed. It also
             ' stores a zero total for this selection.

@@ -42,6 +42,8 @@ Partial Public Class Form1
 
         If test = "vrai" Then
             heure2 = TimeSpan.Parse(Date.Now.ToString("HH:mm:ss"))
+        Else
+            heure2 = TimeSpan.Parse(TextBox7.Text)
         End If
 
 
