@@ -81,6 +81,8 @@ Partial Public Class Form1
             TextBox6.Text = Date.Now.ToString("HH:mm:ss")
 
 
+            ' The running mark that the check above reads.
+            ecrireINI("boutonstop", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text, "vrai")
             Dim ss = ComboBox8.Text & ComboBox2.Text & ComboBox1.Text
             etatTravail(ss) = True
 

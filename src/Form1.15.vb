@@ -76,6 +76,8 @@ Partial Public Class Form1
             TextBox1.Text = DateTime.Now.ToString("dd/MM/yyyy-------HH:mm:ss")
             TextBox3.Text = DateTime.Now.ToString("dd/MM/yyyy")
             TextBox6.Text = DateTime.Now.ToString("HH:mm:ss")
+            ' The running mark that the check above reads.
+            ecrireINI("boutonstop", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text, "vrai")
             'remplissage du dictionnaire
             Dim cle As String = ComboBox8.Text & ComboBox2.Text & ComboBox1.Text
             ' Uses the same concatenated key as the settings entries.
@@ -85,8 +87,7 @@ Partial Public Class Form1
 
 
             ComboBox3.Items.Add(ComboBox2.Text & "  " & ComboBox1.Text)
-            ' Add does not look for an existing entry, so starting the same pair again lists it
-            ' twice.
+            ' Add does not look for an existing entry; a pair already running was refused above.
             ComboBox3.Sorted = True
 
 
@@ -150,6 +151,8 @@ Partial Public Class Form1
         Dim n As Integer
         For n = 0 To (ComboBox2.Items.Count - 1) Step 1
             Dim traval As String = ComboBox2.Items(n).ToString()
+            ' Only persons running this job are stopped; the others are left as they are.
+            If lireINI("boutonstop", ComboBox8.Text & traval & ComboBox1.Text) <> "vrai" Then Continue For
             ' Moving the selection makes ComboBox2 name job n for boutonstoptous, which takes no
             ' job argument.
             ComboBox2.SelectedIndex = n

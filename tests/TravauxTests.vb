@@ -169,6 +169,15 @@ Public Class TravauxTests
                    Assert.Equal("faux", Lire("boutonstop", "AtelierBernardMontage"))
                    TimeSpan.Parse(Lire("htot1", "AtelierBernardMontage"))
                    Assert.Equal("Start individuel", f.Button1.Text)
+
+                   ' Seule Alice travaille au montage, Bernard est à la soudure : Stop tous ne touche pas à Bernard.
+                   Module1.ecrireINI("boutonstop", "AtelierBernardSoudure", "vrai")
+                   Cliquer(f.Button1)
+                   Cliquer(f.Button14)
+                   Assert.Equal("faux", Lire("boutonstop", "AtelierAliceMontage"))
+                   Assert.Equal("vrai", Lire("boutonstop", "AtelierBernardSoudure"))
+                   Assert.Equal("Montage", f.ComboBox1.Text)
+                   Assert.DoesNotContain("Bernard  Montage", File.ReadAllLines("tencours.txt"))
                End Sub)
     End Sub
 
