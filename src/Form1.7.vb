@@ -80,10 +80,10 @@ Partial Public Class Form1
     ''' <summary>
     ''' This enforces the mask 000.00:00:00 one position at a time, for example "001.07:25:45".
     ''' Positions 0-2, 4-5, 7-8 and 10-11 take digits, position 3 takes '.', and positions 6 and 9
-    ''' take ':'.
+    ''' take ':'. Control keys such as Backspace are let through everywhere.
     ''' </summary>
     Private Sub TextBox13_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox13.KeyPress
-        If Not Char.IsDigit(e.KeyChar) AndAlso Not e.KeyChar = "."c AndAlso Not e.KeyChar = ":"c Then
+        If Not Char.IsDigit(e.KeyChar) AndAlso Not e.KeyChar = "."c AndAlso Not e.KeyChar = ":"c AndAlso Not Char.IsControl(e.KeyChar) Then
             e.Handled = True
         End If
         If Len(TextBox13.Text) = 0 Then
@@ -106,7 +106,7 @@ Partial Public Class Form1
         End If
         If Len(TextBox13.Text) = 3 Then
             ' 46 is the code for '.', and 58 below is the code for ':'.
-            If Not Asc(e.KeyChar) = 46 Then
+            If Not (Asc(e.KeyChar) = 46 Or char.IsControl(e.KeyChar)) Then
                 e.Handled = True
 
             End If
@@ -124,7 +124,7 @@ Partial Public Class Form1
             End If
         End If
         If Len(TextBox13.Text) = 6 Then
-            If Not Asc(e.KeyChar) = 58 Then
+            If Not (Asc(e.KeyChar) = 58 Or char.IsControl(e.KeyChar)) Then
                 e.Handled = True
 
             End If
@@ -142,7 +142,7 @@ Partial Public Class Form1
             End If
         End If
         If Len(TextBox13.Text) = 9 Then
-            If Not Asc(e.KeyChar) = 58 Then
+            If Not (Asc(e.KeyChar) = 58 Or char.IsControl(e.KeyChar)) Then
                 e.Handled = True
 
             End If
@@ -180,6 +180,7 @@ Partial Public Class Form1
             MessageBox.Show("Le format doit être 000.00:00:00", "Format incorrect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             TextBox13.Focus()
             TextBox13.SelectAll() ' Sélectionner tout le texte dans le champ pour faciliter la correction
+            Exit Sub
         End If
         ' An all-zero duration is replaced by 000.03:00:00 and is not saved.
         If TextBox13.Text = "000.00:00:00" Then

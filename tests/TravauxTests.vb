@@ -215,6 +215,7 @@ Public Class TravauxTests
                    f.TextBox13.Text = "001"
                    Assert.True(touche("5"c))
                    Assert.False(touche("."c))
+                   Assert.False(touche(ControlChars.Back))
                    f.TextBox13.Text = "001.07"
                    Assert.True(touche("."c))
                    Assert.False(touche(":"c))
@@ -227,6 +228,10 @@ Public Class TravauxTests
                    f.TextBox13.Text = "000.00:00:00"
                    Evenement(f.TextBox13, "OnLostFocus", EventArgs.Empty)
                    Assert.Equal("000.03:00:00", f.TextBox13.Text)
+                   Assert.Equal("", Lire("heurestr", "AtelierMontage"))
+                   f.TextBox13.Text = "001:07.25:45"
+                   Evenement(f.TextBox13, "OnLostFocus", EventArgs.Empty)
+                   Assert.Contains("Le format doit être 000.00:00:00", Messages)
                    Assert.Equal("", Lire("heurestr", "AtelierMontage"))
                    f.TextBox13.Text = "001.07:25:45"
                    Evenement(f.TextBox13, "OnLostFocus", EventArgs.Empty)
