@@ -4,9 +4,10 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
-        ' Only an 11-character target such as "01.02:03:04" is graded. Any other text leaves
-        ' TextBox14 as it was, but the coefficient flags below are still saved.
-        If Not (TextBox13.Text = "") And Len(TextBox13.Text) = 11 Then
+        ' Only an 11-character target that reads as a duration, such as "01.02:03:04", is graded.
+        ' Any other text leaves TextBox14 as it was, but the coefficient flags below are still saved.
+        Dim cible As TimeSpan
+        If Not (TextBox13.Text = "") And Len(TextBox13.Text) = 11 AndAlso TimeSpan.TryParse(TextBox13.Text, cible) Then
             If Not (Label3.Text = "") And Not (TextBox13.Text = "") Then
                 Dim temps1, poucentage1, val2, val3 As Single
                 Dim huitheure As Integer
@@ -362,7 +363,8 @@ Partial Public Class Form1
     ''' reversed, so change both together.
     ''' </summary>
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
-        If Not (TextBox13.Text = "") And Len(TextBox13.Text) = 11 Then
+        Dim cible As TimeSpan
+        If Not (TextBox13.Text = "") And Len(TextBox13.Text) = 11 AndAlso TimeSpan.TryParse(TextBox13.Text, cible) Then
             If Not (Label3.Text = "") And Not (TextBox13.Text = "") Then
                 Dim temps1, poucentage1, val2, val3 As Single
                 Dim huitheure As Integer

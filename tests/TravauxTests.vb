@@ -245,6 +245,7 @@ Public Class TravauxTests
         SurFil(Sub()
                    Dim f = Ouvrir()
                    Assert.True(f.RadioButton1.Checked)
+                   f.TextBox13.Text = "00.25:00:00"
                    f.RadioButton2.Checked = True
                    Assert.Equal("False", Lire("coefficient155", "coeff"))
                    Assert.Equal("True", Lire("coefficient120", "coeff"))
