@@ -43,7 +43,7 @@ Partial Public Class Form1
 
         Else
             ComboBox2.Items.Clear()
-            srm2 = New StreamReader(ComboBox8.Text + "employes.txt")
+            srm2 = New StreamReader(key)
             Do While srm2.Peek <> -1
                 ligne = srm2.ReadLine
                 ' Blank lines are skipped so they never become selectable entries.
@@ -89,10 +89,11 @@ Partial Public Class Form1
             Next i
         End If
         ' This second load makes ComboBox2 reflect the file after cleanup and selects its first
-        ' entry.
+        ' entry. A missing or empty file still leaves the list untouched.
         If ComboBox2.Items.Count > 0 Then ComboBox2.SelectedIndex = 0
+        If Not System.IO.File.Exists(key) OrElse New FileInfo(key).Length = 0 Then Exit Sub
         ComboBox2.Items.Clear()
-        srm2 = New StreamReader(ComboBox8.Text + "employes.txt")
+        srm2 = New StreamReader(key)
         Do While srm2.Peek <> -1
             ligne = srm2.ReadLine
             If ligne = "" Then
@@ -126,7 +127,7 @@ Partial Public Class Form1
         If Not System.IO.File.Exists(key) OrElse New FileInfo(key).Length = 0 Then
         Else
             ComboBox1.Items.Clear()
-            srm2 = New StreamReader(ComboBox8.Text + "travaux.txt")
+            srm2 = New StreamReader(key)
             Do While srm2.Peek <> -1
                 ligne = srm2.ReadLine
                 If ligne = "" Then
@@ -156,9 +157,11 @@ Partial Public Class Form1
             Next i
         End If
         If ComboBox2.Items.Count > 0 Then ComboBox2.SelectedIndex = 0
-        ' This second load makes ComboBox1 reflect the file after cleanup.
+        ' This second load makes ComboBox1 reflect the file after cleanup; a missing or empty file
+        ' leaves the list untouched, as above.
+        If Not System.IO.File.Exists(key) OrElse New FileInfo(key).Length = 0 Then Exit Sub
         ComboBox1.Items.Clear()
-        srm2 = New StreamReader(ComboBox8.Text + "travaux.txt")
+        srm2 = New StreamReader(key)
         Do While srm2.Peek <> -1
             ligne = srm2.ReadLine
             If ligne = "" Then

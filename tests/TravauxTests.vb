@@ -413,6 +413,12 @@ Public Class TravauxTests
                    Appeler(f, "Button7_GotFocus")
                    Assert.Equal({"Alice", "Bernard", "Claire"}, f.ComboBox2.Items.Cast(Of String)())
                    Assert.Equal({"Montage"}, f.ComboBox1.Items.Cast(Of String)())
+                   File.Delete("Atelieremployes.txt")
+                   File.Delete("Ateliertravaux.txt")
+                   Appeler(f, "Button8_GotFocus")
+                   Appeler(f, "Button7_GotFocus")
+                   Assert.Equal({"Alice", "Bernard", "Claire"}, f.ComboBox2.Items.Cast(Of String)())
+                   Assert.Equal({"Montage"}, f.ComboBox1.Items.Cast(Of String)())
                End Sub)
     End Sub
 
