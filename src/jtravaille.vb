@@ -43,8 +43,8 @@ Partial Public Class jtravaille
         Me.Width = 431
         Me.Height = 468
 
-        ' nom is taken from ComboBox1.SelectedItem, so Form1.ComboBox2 must have a selection when
-        ' this form opens. Otherwise SelectedItem is Nothing and ToString throws.
+        ' nom is taken from ComboBox1.SelectedItem: the person chosen on Form1, or the first one
+        ' when Form1.ComboBox2 has no selection.
         Dim nom As String
 
         ' Remplir ComboBox1 avec les éléments de ComboBox2
@@ -61,6 +61,8 @@ Partial Public Class jtravaille
             ' ComboBox1_SelectedIndexChanged. That handler already loads the boxes, and the reads
             ' below load them again.
             ComboBox1.SelectedIndex = Form1.ComboBox2.SelectedIndex
+        Else
+            ComboBox1.SelectedIndex = 0
         End If
 
         ' Récupérer le nom de la personne à partir de la combobox du formulaire 
