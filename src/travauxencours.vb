@@ -141,8 +141,8 @@ Public Class travauxencours
             'Ouverture automatique du PDF
             Process.Start(filePath)
         Catch ex As Exception
-            ' Every exception ends up here with this same message.
-            MsgBox("Erreur lors de la création du fichier PDF : un fichier PDF est déjà ouvert. Veuillez le fermer, puis recommencer. ", MsgBoxStyle.Critical)
+            ' Every exception ends up here; the message gives its reason.
+            MsgBox("Erreur lors de la création du fichier PDF : " & ex.Message & vbCrLf & "Si un fichier PDF est déjà ouvert, veuillez le fermer, puis recommencer.", MsgBoxStyle.Critical)
         End Try
     End Sub
 

@@ -163,7 +163,7 @@ Public Class visuelheures
             Process.Start(cheminFichierRapport)
         Catch ex As Exception
 
-            MsgBox("Erreur lors de la création du fichier PDF : un fichier PDF est déjà ouvert. Veuillez le fermer, puis recommencer. ", MsgBoxStyle.Critical)
+            MsgBox("Erreur lors de la création du fichier PDF : " & ex.Message & vbCrLf & "Si un fichier PDF est déjà ouvert, veuillez le fermer, puis recommencer.", MsgBoxStyle.Critical)
 
         End Try
     End Sub
