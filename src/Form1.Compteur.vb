@@ -19,93 +19,94 @@ Partial Public Class Form1
             TextBox14.Text = ""
         End If
         Label9.Text = DateTime.Now.ToString
-        Dim test1 As Integer = 0
+        Dim jourFerie As Integer = 0
         For z = 0 To ComboBox4.Items.Count - 1
             ' In a custom format, "/" is the culture's date separator, so holiday entries must use
             ' that separator and the day-month-year order. A match anywhere in the list sets
-            ' test1, which stops counting for the whole day.
+            ' jourFerie, which stops counting for the whole day.
             If DateTime.Now.ToString("dd/MM/yyyy") = ComboBox4.Items(z) Then
-                test1 = 1
+                jourFerie = 1
             End If
         Next
         Dim jour As String = Format(DateTime.Now.Date, "dddd").ToString
-        Dim test2 As Integer = 1
+        Dim demiJourneeTravaillee As Integer = 1
         If ComboBox2.Text <> "" Then
             ' ComboBox2 must have a selected item whenever its text is not empty, because
             ' SelectedItem.ToString is called here.
-            Dim comboclient As String = ComboBox2.SelectedItem.ToString
+            Dim personne As String = ComboBox2.SelectedItem.ToString
             ' The day names are French, so Format "dddd" only matches them when the current
-            ' culture yields French names. Otherwise test2 stays 1 and no half-day is blocked. Up
-            ' to h4 counts as morning and from h5 as afternoon; a key set to "false" blocks that
-            ' half. And does not short-circuit, so every check reads the INI file on every tick.
-            If jour = "lundi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_lm") = "false" Then
-                test2 = 0
+            ' culture yields French names. Otherwise demiJourneeTravaillee stays 1 and no half-day
+            ' is blocked. Up to h4 counts as morning and from h5 as afternoon; a key set to "false"
+            ' blocks that half. And does not short-circuit, so every check reads the INI file on
+            ' every tick.
+            If jour = "lundi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & personne & "_lm") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "lundi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_lam") = "false" Then
-                test2 = 0
+            If jour = "lundi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & personne & "_lam") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "mardi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_mm") = "false" Then
-                test2 = 0
+            If jour = "mardi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & personne & "_mm") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "mardi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_mam") = "false" Then
-                test2 = 0
+            If jour = "mardi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & personne & "_mam") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "mercredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_mem") = "false" Then
-                test2 = 0
+            If jour = "mercredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & personne & "_mem") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "mercredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_meam") = "false" Then
-                test2 = 0
+            If jour = "mercredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & personne & "_meam") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "jeudi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_jm") = "false" Then
-                test2 = 0
+            If jour = "jeudi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & personne & "_jm") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "jeudi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_jam") = "false" Then
-                test2 = 0
+            If jour = "jeudi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & personne & "_jam") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "vendredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_vm") = "false" Then
-                test2 = 0
+            If jour = "vendredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & personne & "_vm") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "vendredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_vam") = "false" Then
-                test2 = 0
+            If jour = "vendredi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & personne & "_vam") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "samedi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_sm") = "false" Then
-                test2 = 0
+            If jour = "samedi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & personne & "_sm") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "samedi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_sam") = "false" Then
-                test2 = 0
+            If jour = "samedi" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & personne & "_sam") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "dimanche" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_dm") = "false" Then
-                test2 = 0
+            If jour = "dimanche" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h4 And lireINI("jtravaille", ComboBox8.Text & personne & "_dm") = "false" Then
+                demiJourneeTravaillee = 0
             End If
-            If jour = "dimanche" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & comboclient & "_dam") = "false" Then
-                test2 = 0
+            If jour = "dimanche" And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h5 And lireINI("jtravaille", ComboBox8.Text & personne & "_dam") = "false" Then
+                demiJourneeTravaillee = 0
             End If
             ' The half-day checks above run before these reloads, so they compare against h4 and
             ' h5 from the previous tick. An empty value keeps the previous bound. Any other value
             ' must parse as a TimeSpan.
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure1") <> "" Then
-                h1 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure1"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure1") <> "" Then
+                h1 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure1"))
             End If
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure2") <> "" Then
-                h2 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure2"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure2") <> "" Then
+                h2 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure2"))
             End If
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure3") <> "" Then
-                h3 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure3"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure3") <> "" Then
+                h3 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure3"))
             End If
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure4") <> "" Then
-                h4 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure4"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure4") <> "" Then
+                h4 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure4"))
             End If
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure5") <> "" Then
-                h5 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure5"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure5") <> "" Then
+                h5 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure5"))
             End If
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure6") <> "" Then
-                h6 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure6"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure6") <> "" Then
+                h6 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure6"))
             End If
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure7") <> "" Then
-                h7 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure7"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure7") <> "" Then
+                h7 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure7"))
             End If
-            If lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure8") <> "" Then
-                h8 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & comboclient & "_heure8"))
+            If lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure8") <> "" Then
+                h8 = TimeSpan.Parse(lireINI("heuresjournaliere", ComboBox8.Text & personne & "_heure8"))
             End If
         End If
         ' The key joins ComboBox8, ComboBox2 and ComboBox1 with no separator. Only "vrai" lets the
@@ -124,7 +125,7 @@ Partial Public Class Form1
          And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h6 _
          Or TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) >= h7 _
          And TimeSpan.Parse(DateTime.Now.ToString("HH:mm:ss")) <= h8) _
-         And test1 = 0 And test2 = 1 And bouton_stop = "vrai" Then
+         And jourFerie = 0 And demiJourneeTravaillee = 1 And bouton_stop = "vrai" Then
 
             If bouton_stop = "vrai" Then
                 ' One tick adds one second. Seconds roll into minutes at 60, minutes into hours at
@@ -189,64 +190,63 @@ Partial Public Class Form1
 
             If bouton_stop = "vrai" Then
                 temps1jour()
-                Dim tata As String = result1jour.ToString
+                Dim texteResultat As String = result1jour.ToString
                 Dim t1 As String
-                Dim heureint As Single
-                Dim heure4 As Single
-                Dim heure3 As Single
-                Dim heure2 As Single
-                Dim heure1 As Single
+                Dim jours As Single
+                Dim heures As Single
+                Dim minutes As Single
+                Dim secondes As Single
 
                 ' result1jour.ToString has the form [d.]hh:mm:ss. Lengths 10 to 13 mean 1 to 4 day
                 ' digits, and hours, minutes and seconds then sit at fixed offsets from the end
                 ' (-8, -5, -2). Under one day the text is hh:mm:ss, 8 characters, and falls
                 ' through to TotalSeconds. That equals the packed value because the day digit is
                 ' zero.
-                If Len(tata) = 10 Then
-                    t1 = tata.Substring(tata.Length - 10, 1)
+                If Len(texteResultat) = 10 Then
+                    t1 = texteResultat.Substring(texteResultat.Length - 10, 1)
                     ' t1 is a String. Multiplying converts it to a number implicitly, so a
                     ' non-numeric field raises InvalidCastException.
-                    heure4 = t1 * 60 * 60 * 60
-                    t1 = tata.Substring(tata.Length - 8, 2)
-                    heure3 = t1 * 60 * 60
-                    t1 = tata.Substring(tata.Length - 5, 2)
-                    heure2 = t1 * 60
-                    t1 = tata.Substring(tata.Length - 2, 2)
-                    heure1 = t1
-                    temps = heure4 + heure3 + heure2 + heure1
+                    jours = t1 * 60 * 60 * 60
+                    t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                    heures = t1 * 60 * 60
+                    t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                    minutes = t1 * 60
+                    t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                    secondes = t1
+                    temps = jours + heures + minutes + secondes
                 Else
-                    If Len(tata) = 11 Then
-                        t1 = tata.Substring(tata.Length - 11, 2)
-                        heure4 = t1 * 60 * 60 * 60
-                        t1 = tata.Substring(tata.Length - 8, 2)
-                        heure3 = t1 * 60 * 60
-                        t1 = tata.Substring(tata.Length - 5, 2)
-                        heure2 = t1 * 60
-                        t1 = tata.Substring(tata.Length - 2, 2)
-                        heure1 = t1
-                        temps = heure4 + heure3 + heure2 + heure1
+                    If Len(texteResultat) = 11 Then
+                        t1 = texteResultat.Substring(texteResultat.Length - 11, 2)
+                        jours = t1 * 60 * 60 * 60
+                        t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                        heures = t1 * 60 * 60
+                        t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                        minutes = t1 * 60
+                        t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                        secondes = t1
+                        temps = jours + heures + minutes + secondes
                     Else
-                        If Len(tata) = 12 Then
-                            t1 = tata.Substring(tata.Length - 12, 3)
-                            heure4 = t1 * 60 * 60 * 60
-                            t1 = tata.Substring(tata.Length - 8, 2)
-                            heure3 = t1 * 60 * 60
-                            t1 = tata.Substring(tata.Length - 5, 2)
-                            heure2 = t1 * 60
-                            t1 = tata.Substring(tata.Length - 2, 2)
-                            heure1 = t1
-                            temps = heureint + heure4 + heure3 + heure2 + heure1
+                        If Len(texteResultat) = 12 Then
+                            t1 = texteResultat.Substring(texteResultat.Length - 12, 3)
+                            jours = t1 * 60 * 60 * 60
+                            t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                            heures = t1 * 60 * 60
+                            t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                            minutes = t1 * 60
+                            t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                            secondes = t1
+                            temps = jours + heures + minutes + secondes
                         Else
-                            If Len(tata) = 13 Then
-                                t1 = tata.Substring(tata.Length - 13, 4)
-                                heure4 = t1 * 60 * 60 * 60
-                                t1 = tata.Substring(tata.Length - 8, 2)
-                                heure3 = t1 * 60 * 60
-                                t1 = tata.Substring(tata.Length - 5, 2)
-                                heure2 = t1 * 60
-                                t1 = tata.Substring(tata.Length - 2, 2)
-                                heure1 = t1
-                                temps = heureint + heure4 + heure3 + heure2 + heure1
+                            If Len(texteResultat) = 13 Then
+                                t1 = texteResultat.Substring(texteResultat.Length - 13, 4)
+                                jours = t1 * 60 * 60 * 60
+                                t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                                heures = t1 * 60 * 60
+                                t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                                minutes = t1 * 60
+                                t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                                secondes = t1
+                                temps = jours + heures + minutes + secondes
                             Else
                                 temps = result1jour.TotalSeconds
                             End If
@@ -304,59 +304,58 @@ Partial Public Class Form1
                 ' provided TextBox3 holds text.
                 If bouton_stop = "faux" And TextBox3.Text <> "" Then
                     temps1jour()
-                    Dim ta, t1 As String
-                    Dim heureint As Single
-                    Dim heure4 As Single
-                    Dim heure3 As Single
-                    Dim heure2 As Single
-                    Dim heure1 As Single
-                    ta = Label3.Text.ToString
+                    Dim texteTotal, t1 As String
+                    Dim jours As Single
+                    Dim heures As Single
+                    Dim minutes As Single
+                    Dim secondes As Single
+                    texteTotal = Label3.Text.ToString
 
                     ' Label3.Text is split the same way as result1jour above, so it must use the
                     ' same [d.]hh:mm:ss layout.
-                    If Len(ta) = 10 Then
-                        t1 = ta.Substring(ta.Length - 10, 1)
-                        heure4 = t1 * 60 * 60 * 60
-                        t1 = ta.Substring(ta.Length - 8, 2)
-                        heure3 = t1 * 60 * 60
-                        t1 = ta.Substring(ta.Length - 5, 2)
-                        heure2 = t1 * 60
-                        t1 = ta.Substring(ta.Length - 2, 2)
-                        heure1 = t1
-                        temps = heure4 + heure3 + heure2 + heure1
+                    If Len(texteTotal) = 10 Then
+                        t1 = texteTotal.Substring(texteTotal.Length - 10, 1)
+                        jours = t1 * 60 * 60 * 60
+                        t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                        heures = t1 * 60 * 60
+                        t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                        minutes = t1 * 60
+                        t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                        secondes = t1
+                        temps = jours + heures + minutes + secondes
                     Else
-                        If Len(ta) = 11 Then
-                            t1 = ta.Substring(ta.Length - 11, 2)
-                            heure4 = t1 * 60 * 60 * 60
-                            t1 = ta.Substring(ta.Length - 8, 2)
-                            heure3 = t1 * 60 * 60
-                            t1 = ta.Substring(ta.Length - 5, 2)
-                            heure2 = t1 * 60
-                            t1 = ta.Substring(ta.Length - 2, 2)
-                            heure1 = t1
-                            temps = heure4 + heure3 + heure2 + heure1
+                        If Len(texteTotal) = 11 Then
+                            t1 = texteTotal.Substring(texteTotal.Length - 11, 2)
+                            jours = t1 * 60 * 60 * 60
+                            t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                            heures = t1 * 60 * 60
+                            t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                            minutes = t1 * 60
+                            t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                            secondes = t1
+                            temps = jours + heures + minutes + secondes
                         Else
-                            If Len(ta) = 12 Then
-                                t1 = ta.Substring(ta.Length - 12, 3)
-                                heure4 = t1 * 60 * 60 * 60
-                                t1 = ta.Substring(ta.Length - 8, 2)
-                                heure3 = t1 * 60 * 60
-                                t1 = ta.Substring(ta.Length - 5, 2)
-                                heure2 = t1 * 60
-                                t1 = ta.Substring(ta.Length - 2, 2)
-                                heure1 = t1
-                                temps = heureint + heure4 + heure3 + heure2 + heure1
+                            If Len(texteTotal) = 12 Then
+                                t1 = texteTotal.Substring(texteTotal.Length - 12, 3)
+                                jours = t1 * 60 * 60 * 60
+                                t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                                heures = t1 * 60 * 60
+                                t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                                minutes = t1 * 60
+                                t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                                secondes = t1
+                                temps = jours + heures + minutes + secondes
                             Else
-                                If Len(ta) = 13 Then
-                                    t1 = ta.Substring(ta.Length - 13, 4)
-                                    heure4 = t1 * 60 * 60 * 60
-                                    t1 = ta.Substring(ta.Length - 8, 2)
-                                    heure3 = t1 * 60 * 60
-                                    t1 = ta.Substring(ta.Length - 5, 2)
-                                    heure2 = t1 * 60
-                                    t1 = ta.Substring(ta.Length - 2, 2)
-                                    heure1 = t1
-                                    temps = heureint + heure4 + heure3 + heure2 + heure1
+                                If Len(texteTotal) = 13 Then
+                                    t1 = texteTotal.Substring(texteTotal.Length - 13, 4)
+                                    jours = t1 * 60 * 60 * 60
+                                    t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                                    heures = t1 * 60 * 60
+                                    t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                                    minutes = t1 * 60
+                                    t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                                    secondes = t1
+                                    temps = jours + heures + minutes + secondes
                                 Else
                                     ' Label3.Text must parse as a TimeSpan whenever its length is
                                     ' outside 10 to 13.
@@ -443,57 +442,56 @@ Partial Public Class Form1
 
             If bouton_stop = "vrai" Then
                 temps1jour()
-                Dim tata As String = result1jour.ToString
+                Dim texteResultat As String = result1jour.ToString
                 Dim t1 As String
-                Dim heureint As Single
-                Dim heure4 As Single
-                Dim heure3 As Single
-                Dim heure2 As Single
-                Dim heure1 As Single
+                Dim jours As Single
+                Dim heures As Single
+                Dim minutes As Single
+                Dim secondes As Single
 
-                If Len(tata) = 10 Then
-                    t1 = tata.Substring(tata.Length - 10, 1)
-                    heure4 = t1 * 60 * 60 * 60
-                    t1 = tata.Substring(tata.Length - 8, 2)
-                    heure3 = t1 * 60 * 60
-                    t1 = tata.Substring(tata.Length - 5, 2)
-                    heure2 = t1 * 60
-                    t1 = tata.Substring(tata.Length - 2, 2)
-                    heure1 = t1
-                    temps = heure4 + heure3 + heure2 + heure1
+                If Len(texteResultat) = 10 Then
+                    t1 = texteResultat.Substring(texteResultat.Length - 10, 1)
+                    jours = t1 * 60 * 60 * 60
+                    t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                    heures = t1 * 60 * 60
+                    t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                    minutes = t1 * 60
+                    t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                    secondes = t1
+                    temps = jours + heures + minutes + secondes
                 Else
-                    If Len(tata) = 11 Then
-                        t1 = tata.Substring(tata.Length - 11, 2)
-                        heure4 = t1 * 60 * 60 * 60
-                        t1 = tata.Substring(tata.Length - 8, 2)
-                        heure3 = t1 * 60 * 60
-                        t1 = tata.Substring(tata.Length - 5, 2)
-                        heure2 = t1 * 60
-                        t1 = tata.Substring(tata.Length - 2, 2)
-                        heure1 = t1
-                        temps = heure4 + heure3 + heure2 + heure1
+                    If Len(texteResultat) = 11 Then
+                        t1 = texteResultat.Substring(texteResultat.Length - 11, 2)
+                        jours = t1 * 60 * 60 * 60
+                        t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                        heures = t1 * 60 * 60
+                        t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                        minutes = t1 * 60
+                        t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                        secondes = t1
+                        temps = jours + heures + minutes + secondes
                     Else
-                        If Len(tata) = 12 Then
-                            t1 = tata.Substring(tata.Length - 12, 3)
-                            heure4 = t1 * 60 * 60 * 60
-                            t1 = tata.Substring(tata.Length - 8, 2)
-                            heure3 = t1 * 60 * 60
-                            t1 = tata.Substring(tata.Length - 5, 2)
-                            heure2 = t1 * 60
-                            t1 = tata.Substring(tata.Length - 2, 2)
-                            heure1 = t1
-                            temps = heureint + heure4 + heure3 + heure2 + heure1
+                        If Len(texteResultat) = 12 Then
+                            t1 = texteResultat.Substring(texteResultat.Length - 12, 3)
+                            jours = t1 * 60 * 60 * 60
+                            t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                            heures = t1 * 60 * 60
+                            t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                            minutes = t1 * 60
+                            t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                            secondes = t1
+                            temps = jours + heures + minutes + secondes
                         Else
-                            If Len(tata) = 13 Then
-                                t1 = tata.Substring(tata.Length - 13, 4)
-                                heure4 = t1 * 60 * 60 * 60
-                                t1 = tata.Substring(tata.Length - 8, 2)
-                                heure3 = t1 * 60 * 60
-                                t1 = tata.Substring(tata.Length - 5, 2)
-                                heure2 = t1 * 60
-                                t1 = tata.Substring(tata.Length - 2, 2)
-                                heure1 = t1
-                                temps = heureint + heure4 + heure3 + heure2 + heure1
+                            If Len(texteResultat) = 13 Then
+                                t1 = texteResultat.Substring(texteResultat.Length - 13, 4)
+                                jours = t1 * 60 * 60 * 60
+                                t1 = texteResultat.Substring(texteResultat.Length - 8, 2)
+                                heures = t1 * 60 * 60
+                                t1 = texteResultat.Substring(texteResultat.Length - 5, 2)
+                                minutes = t1 * 60
+                                t1 = texteResultat.Substring(texteResultat.Length - 2, 2)
+                                secondes = t1
+                                temps = jours + heures + minutes + secondes
                             Else
                                 temps = result1jour.TotalSeconds
                             End If
@@ -536,57 +534,56 @@ Partial Public Class Form1
             Else
                 If bouton_stop = "faux" And TextBox3.Text <> "" Then
                     temps1jour()
-                    Dim ta, t1 As String
-                    Dim heureint As Single
-                    Dim heure4 As Single
-                    Dim heure3 As Single
-                    Dim heure2 As Single
-                    Dim heure1 As Single
-                    ta = Label3.Text.ToString
+                    Dim texteTotal, t1 As String
+                    Dim jours As Single
+                    Dim heures As Single
+                    Dim minutes As Single
+                    Dim secondes As Single
+                    texteTotal = Label3.Text.ToString
 
-                    If Len(ta) = 10 Then
-                        t1 = ta.Substring(ta.Length - 10, 1)
-                        heure4 = t1 * 60 * 60 * 60
-                        t1 = ta.Substring(ta.Length - 8, 2)
-                        heure3 = t1 * 60 * 60
-                        t1 = ta.Substring(ta.Length - 5, 2)
-                        heure2 = t1 * 60
-                        t1 = ta.Substring(ta.Length - 2, 2)
-                        heure1 = t1
-                        temps = heure4 + heure3 + heure2 + heure1
+                    If Len(texteTotal) = 10 Then
+                        t1 = texteTotal.Substring(texteTotal.Length - 10, 1)
+                        jours = t1 * 60 * 60 * 60
+                        t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                        heures = t1 * 60 * 60
+                        t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                        minutes = t1 * 60
+                        t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                        secondes = t1
+                        temps = jours + heures + minutes + secondes
                     Else
-                        If Len(ta) = 11 Then
-                            t1 = ta.Substring(ta.Length - 11, 2)
-                            heure4 = t1 * 60 * 60 * 60
-                            t1 = ta.Substring(ta.Length - 8, 2)
-                            heure3 = t1 * 60 * 60
-                            t1 = ta.Substring(ta.Length - 5, 2)
-                            heure2 = t1 * 60
-                            t1 = ta.Substring(ta.Length - 2, 2)
-                            heure1 = t1
-                            temps = heure4 + heure3 + heure2 + heure1
+                        If Len(texteTotal) = 11 Then
+                            t1 = texteTotal.Substring(texteTotal.Length - 11, 2)
+                            jours = t1 * 60 * 60 * 60
+                            t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                            heures = t1 * 60 * 60
+                            t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                            minutes = t1 * 60
+                            t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                            secondes = t1
+                            temps = jours + heures + minutes + secondes
                         Else
-                            If Len(ta) = 12 Then
-                                t1 = ta.Substring(ta.Length - 12, 3)
-                                heure4 = t1 * 60 * 60 * 60
-                                t1 = ta.Substring(ta.Length - 8, 2)
-                                heure3 = t1 * 60 * 60
-                                t1 = ta.Substring(ta.Length - 5, 2)
-                                heure2 = t1 * 60
-                                t1 = ta.Substring(ta.Length - 2, 2)
-                                heure1 = t1
-                                temps = heureint + heure4 + heure3 + heure2 + heure1
+                            If Len(texteTotal) = 12 Then
+                                t1 = texteTotal.Substring(texteTotal.Length - 12, 3)
+                                jours = t1 * 60 * 60 * 60
+                                t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                                heures = t1 * 60 * 60
+                                t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                                minutes = t1 * 60
+                                t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                                secondes = t1
+                                temps = jours + heures + minutes + secondes
                             Else
-                                If Len(ta) = 13 Then
-                                    t1 = ta.Substring(ta.Length - 13, 4)
-                                    heure4 = t1 * 60 * 60 * 60
-                                    t1 = ta.Substring(ta.Length - 8, 2)
-                                    heure3 = t1 * 60 * 60
-                                    t1 = ta.Substring(ta.Length - 5, 2)
-                                    heure2 = t1 * 60
-                                    t1 = ta.Substring(ta.Length - 2, 2)
-                                    heure1 = t1
-                                    temps = heureint + heure4 + heure3 + heure2 + heure1
+                                If Len(texteTotal) = 13 Then
+                                    t1 = texteTotal.Substring(texteTotal.Length - 13, 4)
+                                    jours = t1 * 60 * 60 * 60
+                                    t1 = texteTotal.Substring(texteTotal.Length - 8, 2)
+                                    heures = t1 * 60 * 60
+                                    t1 = texteTotal.Substring(texteTotal.Length - 5, 2)
+                                    minutes = t1 * 60
+                                    t1 = texteTotal.Substring(texteTotal.Length - 2, 2)
+                                    secondes = t1
+                                    temps = jours + heures + minutes + secondes
                                 Else
                                     ' An empty label leaves temps at its value from the last tick.
                                     If Label3.Text <> "" Then
@@ -674,15 +671,15 @@ Partial Public Class Form1
 
         heure()
         ' The expected duration must be exactly 12 characters, as in ddd.hh:mm:ss, and not the
-        ' zero duration. This keeps hop2 from being zero in the division below.
+        ' zero duration. This keeps secondesPrescrites from being zero in the division below.
         If Label3.Text <> "" And TextBox13.Text <> "" And Len(TextBox13.Text) = 12 And TextBox13.Text <> "000.00:00:00" Then
-            Dim loufoque As Integer
-            ' loufoque sets how steeply an overrun lowers the mark. The overrun percentage is
+            Dim bareme As Integer
+            ' bareme sets how steeply an overrun lowers the mark. The overrun percentage is
             ' divided by 155 or by 120, so 155 is the milder scale.
             If RadioButton1.Checked Then
-                loufoque = 155
+                bareme = 155
             Else
-                loufoque = 120
+                bareme = 120
             End If
             ' The graded total comes from result1jour2 only when heuredecale is 0 and Button1
             ' reads "Stop individuel". Otherwise it comes from Label3, which must then parse as a
@@ -694,24 +691,26 @@ Partial Public Class Form1
             End If
             heur2 = TimeSpan.Parse(TextBox13.Text)
             ' Assigning the Double TotalSeconds to an Integer rounds to the nearest whole second.
-            Dim hop1 As Integer = heur1.TotalSeconds
-            Dim hop2 As Integer = heur2.TotalSeconds
-            Dim hop3 As Integer = hop1 - hop2
+            Dim secondesFaites As Integer = heur1.TotalSeconds
+            Dim secondesPrescrites As Integer = heur2.TotalSeconds
+            Dim depassement As Integer = secondesFaites - secondesPrescrites
             ' "/" is floating division, and the overrun percentage is then rounded to an Integer.
-            ' Example: 3600 s spent against 3000 s expected gives hop3 = 600 and hop4 = 20.
-            Dim hop4 As Integer = hop3 / hop2 * 100
+            ' Example: 3600 s spent against 3000 s expected gives depassement = 600 and
+            ' pourcentageDepassement = 20.
+            Dim pourcentageDepassement As Integer = depassement / secondesPrescrites * 100
             ' Finishing on time or early earns the full mark from notemaxi.
-            If hop3 < 0 Or hop3 = 0 Then
+            If depassement < 0 Or depassement = 0 Then
                 TextBox14.Text = notemaxi.Text
             Else
                 ' The mark moves in steps of 0.5: divide by 5, round to one decimal, multiply
-                ' back. Example with notemaxi 20, hop4 20 and the 155 scale: 20 - 20*20/155 =
-                ' 17.42, divided by 5 is 3.48, which rounds to 3.5, and times 5 gives 17.5. On the
-                ' 120 scale the same overrun gives 16.5. notemaxi.Text must hold a number.
-                TextBox14.Text = Math.Round(((notemaxi.Text - notemaxi.Text * hop4 / loufoque) / 5), 1) * 5
+                ' back. Example with notemaxi 20, pourcentageDepassement 20 and the 155 scale:
+                ' 20 - 20*20/155 = 17.42, divided by 5 is 3.48, which rounds to 3.5, and times 5
+                ' gives 17.5. On the 120 scale the same overrun gives 16.5. notemaxi.Text must hold
+                ' a number.
+                TextBox14.Text = Math.Round(((notemaxi.Text - notemaxi.Text * pourcentageDepassement / bareme) / 5), 1) * 5
             End If
             ' This floor is tested on every pass, so a large overrun never shows a mark below 1.
-            If Math.Round(((notemaxi.Text - notemaxi.Text * hop4 / loufoque) / 5), 1) * 5 <= 1 Then
+            If Math.Round(((notemaxi.Text - notemaxi.Text * pourcentageDepassement / bareme) / 5), 1) * 5 <= 1 Then
                 TextBox14.Text = 1
             End If
             If TextBox13.Text = "" Then

@@ -10,13 +10,13 @@ Partial Public Class Form1
         If Not (TextBox13.Text = "") And Len(TextBox13.Text) = 11 AndAlso TimeSpan.TryParse(TextBox13.Text, cible) Then
             If Not (Label3.Text = "") And Not (TextBox13.Text = "") Then
                 Dim temps1, poucentage1, val2, val3 As Single
-                Dim huitheure As Integer
+                Dim bareme As Integer
                 If Me.RadioButton1.Checked Then
                     ' The divisor is the percentage overrun at which the grade reaches zero: 155%
                     ' with RadioButton1 checked, 120% otherwise.
-                    huitheure = 155
+                    bareme = 155
                 Else
-                    huitheure = 120
+                    bareme = 120
                 End If
                 val2 = result1jour2.TotalSeconds
                 val3 = TimeSpan.Parse(TextBox13.Text.ToString).TotalSeconds
@@ -33,7 +33,7 @@ Partial Public Class Form1
                     ' 0.5 by scaling through 5. With notemaxi 20, 31% and divisor 120: 20 - 5.167
                     ' = 14.833, /5 = 2.967, rounded to 3.0, x5 = 15. notemaxi.Text is converted
                     ' implicitly, so text that is not a number throws InvalidCastException.
-                    TextBox14.Text = Math.Round((notemaxi.Text - ((notemaxi.Text * poucentage1) / huitheure)) / 5, 1) * 5
+                    TextBox14.Text = Math.Round((notemaxi.Text - ((notemaxi.Text * poucentage1) / bareme)) / 5, 1) * 5
                 End If
 
             End If
@@ -367,11 +367,11 @@ Partial Public Class Form1
         If Not (TextBox13.Text = "") And Len(TextBox13.Text) = 11 AndAlso TimeSpan.TryParse(TextBox13.Text, cible) Then
             If Not (Label3.Text = "") And Not (TextBox13.Text = "") Then
                 Dim temps1, poucentage1, val2, val3 As Single
-                Dim huitheure As Integer
+                Dim bareme As Integer
                 If Me.RadioButton1.Checked Then
-                    huitheure = 155
+                    bareme = 155
                 Else
-                    huitheure = 120
+                    bareme = 120
                 End If
                 val2 = result1jour2.TotalSeconds
                 val3 = TimeSpan.Parse(TextBox13.Text.ToString).TotalSeconds
@@ -381,7 +381,7 @@ Partial Public Class Form1
                     TextBox14.Text = notemaxi.Text
                 Else
 
-                    TextBox14.Text = Math.Round((notemaxi.Text - ((notemaxi.Text * poucentage1) / huitheure)) / 5, 1) * 5
+                    TextBox14.Text = Math.Round((notemaxi.Text - ((notemaxi.Text * poucentage1) / bareme)) / 5, 1) * 5
                 End If
             End If
         End If
