@@ -763,8 +763,8 @@ Partial Public Class Form1
                         For i As Integer = 0 To ComboBox4.Items.Count - 1
 
                             ' Only the inner dates of the span are checked (j from 1 to Count-2).
-                            ' The first and last days are handled by partimatin and
-                            ' partiapareilmidi instead. Each match here removes the hours its
+                            ' The first and last days are handled by debutFerie and
+                            ' finFerie instead. Each match here removes the hours its
                             ' weekday counts (heuresDuJour) from the result. A date listed twice in
                             ' ComboBox4 is counted twice.
                             For j As Integer = 1 To ComboBox5.Items.Count - 2
@@ -781,30 +781,30 @@ Partial Public Class Form1
 
                         ' Declared without a type, so this is Object holding a TimeSpan, and the
                         ' subtraction from it below is resolved at run time.
-                        Dim textenomdujour
-                        textenomdujour = TimeSpan.FromTicks(nbjf)
+                        Dim heurejf
+                        heurejf = TimeSpan.FromTicks(nbjf)
 
 
-                        Dim partimatin As Integer
-                        Dim partiapareilmidi As Integer
+                        Dim debutFerie As Integer
+                        Dim finFerie As Integer
 
                         ' The start and stop dates are compared as the text typed in TextBox3 and
                         ' TextBox4, while the inner-day loop compares CStr(Date) values. Both
                         ' forms must match the ComboBox4 entries.
                         For i As Integer = 0 To ComboBox4.Items.Count - 1
                             If TextBox3.Text = ComboBox4.Items(i) Then
-                                partimatin = 1
+                                debutFerie = 1
                                 Exit For
                             Else
-                                partimatin = 0
+                                debutFerie = 0
                             End If
                         Next
                         For i As Integer = 0 To ComboBox4.Items.Count - 1
                             If TextBox4.Text = ComboBox4.Items(i) Then
-                                partiapareilmidi = 1
+                                finFerie = 1
                                 Exit For
                             Else
-                                partiapareilmidi = 0
+                                finFerie = 0
                             End If
                         Next
 
@@ -813,14 +813,14 @@ Partial Public Class Form1
                         ' htotapm1). A holiday on the stop date drops the last-day part (htotm2 +
                         ' htotapm2). Both on holidays drops both, leaving only the weekday totals,
                         ' the previous total and the inner-holiday deduction.
-                        If partimatin = 1 And partiapareilmidi = 0 Then
-                            result1jour = htotm2 + htotapm2 + tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - textenomdujour
-                        ElseIf partimatin = 0 And partiapareilmidi = 1 Then
-                            result1jour = htotm1 + htotapm1 + tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - textenomdujour
-                        ElseIf partimatin = 1 And partiapareilmidi = 1 Then
-                            result1jour = tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - textenomdujour
+                        If debutFerie = 1 And finFerie = 0 Then
+                            result1jour = htotm2 + htotapm2 + tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - heurejf
+                        ElseIf debutFerie = 0 And finFerie = 1 Then
+                            result1jour = htotm1 + htotapm1 + tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - heurejf
+                        ElseIf debutFerie = 1 And finFerie = 1 Then
+                            result1jour = tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - heurejf
                         Else
-                            result1jour = heuretotal1 + heuretotal2 + tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - textenomdujour
+                            result1jour = heuretotal1 + heuretotal2 + tlundim + tlundiapm + tmardim + tmardiapm + tmercredim + tmercrediapm + tjeudim + tjeudiapm + tvendredim + tvendrediapm + tsamedim + tsamediapm + tdimanchem + tdimancheapm + heure3 - heurejf
                         End If
 
                         ' Label3 and TextBox5 both take the new total, and they are written below
@@ -839,11 +839,10 @@ Partial Public Class Form1
                 Dim temps1 As String = result1jour.ToString
                 Dim str3 As String
 
-                Dim hours As Single
-                Dim hh2 As Single
-                Dim m2 As Single
-                Dim s2 As Single
-                Dim c2 As Single
+                Dim jours As Single
+                Dim heures As Single
+                Dim minutes As Single
+                Dim secondes As Single
 
                 ' The length tells how many leading digits hold the day count of the d.hh:mm:ss
                 ' form. 10 means one digit, as in "1.02:03:04". 11, 12 and 13 mean two, three and
@@ -851,62 +850,62 @@ Partial Public Class Form1
                 If Len(temps1) = 10 Then
 
                     str3 = temps1.Substring(temps1.Length - 10, 1)
-                    hh2 = CDbl(str3) * 60 * 60 * 60
+                    jours = CDbl(str3) * 60 * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 8, 2)
-                    m2 = CDbl(str3) * 60 * 60
+                    heures = CDbl(str3) * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 5, 2)
-                    s2 = CDbl(str3) * 60
+                    minutes = CDbl(str3) * 60
 
                     str3 = temps1.Substring(temps1.Length - 2, 2)
-                    c2 = CSng(str3)
+                    secondes = CSng(str3)
 
-                    temps = hh2 + m2 + s2 + c2
+                    temps = jours + heures + minutes + secondes
                 ElseIf Len(temps1) = 11 Then
                     str3 = temps1.Substring(temps1.Length - 11, 2)
-                    hh2 = CDbl(str3) * 60 * 60 * 60
+                    jours = CDbl(str3) * 60 * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 8, 2)
-                    m2 = CDbl(str3) * 60 * 60
+                    heures = CDbl(str3) * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 5, 2)
-                    s2 = CDbl(str3) * 60
+                    minutes = CDbl(str3) * 60
 
                     str3 = temps1.Substring(temps1.Length - 2, 2)
-                    c2 = CSng(str3)
+                    secondes = CSng(str3)
 
-                    temps = hh2 + m2 + s2 + c2
+                    temps = jours + heures + minutes + secondes
                 ElseIf Len(temps1) = 12 Then
 
                     str3 = temps1.Substring(temps1.Length - 12, 3)
-                    hh2 = CDbl(str3) * 60 * 60 * 60
+                    jours = CDbl(str3) * 60 * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 8, 2)
-                    m2 = CDbl(str3) * 60 * 60
+                    heures = CDbl(str3) * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 5, 2)
-                    s2 = CDbl(str3) * 60
+                    minutes = CDbl(str3) * 60
 
                     str3 = temps1.Substring(temps1.Length - 2, 2)
-                    c2 = CSng(str3)
+                    secondes = CSng(str3)
 
-                    temps = hours + hh2 + m2 + s2 + c2
+                    temps = jours + heures + minutes + secondes
 
                 ElseIf Len(temps1) = 13 Then
                     str3 = temps1.Substring(temps1.Length - 13, 4)
-                    hh2 = CDbl(str3) * 60 * 60 * 60
+                    jours = CDbl(str3) * 60 * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 8, 2)
-                    m2 = CDbl(str3) * 60 * 60
+                    heures = CDbl(str3) * 60 * 60
 
                     str3 = temps1.Substring(temps1.Length - 5, 2)
-                    s2 = CDbl(str3) * 60
+                    minutes = CDbl(str3) * 60
 
                     str3 = temps1.Substring(temps1.Length - 2, 2)
-                    c2 = CSng(str3)
+                    secondes = CSng(str3)
 
-                    temps = hours + hh2 + m2 + s2 + c2
+                    temps = jours + heures + minutes + secondes
                 Else
                     ' Totals under one day ("hh:mm:ss", 8 characters) and negative totals end up
                     ' here as plain seconds.

@@ -9,7 +9,6 @@ Partial Public Class Form1
     ''' to the saved total. Both paths save state to the INI store at the end.
     ''' </summary>
     Private Sub boutonstoptous()
-        Dim tampon As Single 'tampon time
 
         If ComboBox1.Items.Count = 0 Or ComboBox2.Items.Count = 0 Then
             MsgBox("Vous devez au moins rentrer une personne et un travail...")
@@ -784,49 +783,49 @@ Partial Public Class Form1
             ' "hh:mm:ss" under one day, falls to TotalSeconds. Under one day that matches the same
             ' weighting, because the day part is zero.
             Dim t As String
-            Dim hr, min, sec, sous As Single
+            Dim jours, heures, minutes, secondes As Single
             t = result1jour.ToString
             Dim s As String
             If Len(t) = 10 Then
                 s = t.Substring(t.Length - 10, 1)
-                hr = s * 60 * 60 * 60
+                jours = s * 60 * 60 * 60
                 s = t.Substring(t.Length - 8, 2)
-                min = s * 60 * 60
+                heures = s * 60 * 60
                 s = t.Substring(t.Length - 5, 2)
-                sec = s * 60
+                minutes = s * 60
                 s = t.Substring(t.Length - 2, 2)
-                sous = s
-                temps = hr + min + sec + sous
+                secondes = s
+                temps = jours + heures + minutes + secondes
             ElseIf Len(t) = 11 Then
                 s = t.Substring(t.Length - 11, 2)
-                hr = s * 60 * 60 * 60
+                jours = s * 60 * 60 * 60
                 s = t.Substring(t.Length - 8, 2)
-                min = s * 60 * 60
+                heures = s * 60 * 60
                 s = t.Substring(t.Length - 5, 2)
-                sec = s * 60
+                minutes = s * 60
                 s = t.Substring(t.Length - 2, 2)
-                sous = s
-                temps = hr + min + sec + sous
+                secondes = s
+                temps = jours + heures + minutes + secondes
             ElseIf Len(t) = 12 Then
                 s = t.Substring(t.Length - 12, 3)
-                hr = s * 60 * 60 * 60
+                jours = s * 60 * 60 * 60
                 s = t.Substring(t.Length - 8, 2)
-                min = s * 60 * 60
+                heures = s * 60 * 60
                 s = t.Substring(t.Length - 5, 2)
-                sec = s * 60
+                minutes = s * 60
                 s = t.Substring(t.Length - 2, 2)
-                sous = s
-                temps = tampon + hr + min + sec + sous
+                secondes = s
+                temps = jours + heures + minutes + secondes
             ElseIf Len(t) = 13 Then
                 s = t.Substring(t.Length - 13, 4)
-                hr = s * 60 * 60 * 60
+                jours = s * 60 * 60 * 60
                 s = t.Substring(t.Length - 8, 2)
-                min = s * 60 * 60
+                heures = s * 60 * 60
                 s = t.Substring(t.Length - 5, 2)
-                sec = s * 60
+                minutes = s * 60
                 s = t.Substring(t.Length - 2, 2)
-                sous = s
-                temps = tampon + hr + min + sec + sous
+                secondes = s
+                temps = jours + heures + minutes + secondes
             Else
                 temps = result1jour.TotalSeconds
             End If
@@ -873,8 +872,7 @@ Partial Public Class Form1
 
         ecrireINI("heured1d", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text, TextBox15.Text)
 
-        Dim tut As String = ComboBox2.Text
-        ComboBox2.SelectedItem = tut
+        ComboBox2.SelectedItem = ComboBox2.Text
 
     End Sub
 End Class
