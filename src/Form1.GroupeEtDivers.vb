@@ -134,8 +134,8 @@ Partial Public Class Form1
         For g = 0 To ComboBox2.Items.Count - 1
 
 
-            Dim nomdunom As String = ComboBox2.Items.Item(g).ToString
-            ecrireINI("boutonstop", ComboBox8.Text & nomdunom & ComboBox1.Text, "vrai")
+            Dim nomPersonne As String = ComboBox2.Items.Item(g).ToString
+            ecrireINI("boutonstop", ComboBox8.Text & nomPersonne & ComboBox1.Text, "vrai")
         Next
         Button1.BackColor = Color.Lime
         Button1.Text = "Stop individuel"

@@ -315,15 +315,15 @@ Partial Public Class Form1
             ComboBox4.SelectedIndex = 0
         End If
 
-        Dim LAindid As String
+        Dim heured1d As String
 
 
         ' TextBox15 gets the stored value either way; the branch only spells out the empty case.
-        LAindid = lireINI("heured1d", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
-        If LAindid = "" Then
+        heured1d = lireINI("heured1d", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
+        If heured1d = "" Then
             TextBox15.Text = ""
         Else
-            TextBox15.Text = LAindid
+            TextBox15.Text = heured1d
         End If
 
 
@@ -344,7 +344,7 @@ Partial Public Class Form1
         Dim LH4 As String
         Dim LD1 As String
         Dim LD2 As String
-        Dim Lheurestrurel As String
+        Dim heurestr As String
         Dim boutonstop As String
 
         LH1 = lireINI("heured1", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
@@ -376,8 +376,8 @@ Partial Public Class Form1
             TextBox4.Text = Date.Now.ToString("dd/MM/yyyy")
         End If
         ' This key leaves out the group, so the value belongs to the person across all groups.
-        Lheurestrurel = lireINI("heurestr", ComboBox8.Text + ComboBox1.Text)
-        TextBox13.Text = Lheurestrurel
+        heurestr = lireINI("heurestr", ComboBox8.Text + ComboBox1.Text)
+        TextBox13.Text = heurestr
 
 
         ' The fields above were loaded for ComboBox1's text as it stood before this loop. When a

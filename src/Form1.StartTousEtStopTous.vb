@@ -31,37 +31,37 @@ Partial Public Class Form1
             End If
 
             'si htot1 et htot2 vides, je les initialise à 00:00:00 dans le cas contraire, je ramene la valeur de INI dans label3
-            Dim ahtot, bhtot As String
+            Dim htot1, htot2 As String
             ' Totals already on screen are kept. The settings file is read only when the field is
             ' empty, and a missing value becomes 00:00:00.
             If Label3.Text = "" Then
-                ahtot = lireINI("htot1", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
+                htot1 = lireINI("htot1", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
 
-                If ahtot <> "" Then
-                    Label3.Text = ahtot
+                If htot1 <> "" Then
+                    Label3.Text = htot1
                 Else
                     Label3.Text = "00:00:00"
                 End If
             End If
 
             If TextBox5.Text = "" Then
-                bhtot = lireINI("htot2", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
-                If bhtot <> "" Then
-                    TextBox5.Text = bhtot
+                htot2 = lireINI("htot2", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text)
+                If htot2 <> "" Then
+                    TextBox5.Text = htot2
                 Else
                     TextBox5.Text = "00:00:00"
                 End If
             End If
 
             Dim i As Integer
-            Dim stb As String
+            Dim boutonstop As String
             ' If any person is flagged running on this job, the start is refused and that person
             ' is selected. This check runs after the fields above are filled, so a refused start
             ' still leaves them loaded.
             For i = 0 To (ComboBox1.Items.Count - 1) Step 1
-                stb = lireINI("boutonstop", (ComboBox8.Text & ComboBox2.Text) & ComboBox1.Items(i))
+                boutonstop = lireINI("boutonstop", (ComboBox8.Text & ComboBox2.Text) & ComboBox1.Items(i))
 
-                If stb = "vrai" Then
+                If boutonstop = "vrai" Then
                     MsgBox("cette personne a déjà un travail en route...")
                     ComboBox1.Text = ComboBox1.Items(i)
                     Exit Sub
@@ -129,10 +129,10 @@ Partial Public Class Form1
 
     Private Sub Button14_Click_1(sender As Object, e As EventArgs) Handles Button14.Click
 
-        ' The selection is saved because the loop below moves it through every job.
-        Dim staysave As String = Nothing
+        ' The selection is saved because the loop below moves it through every person.
+        Dim personneChoisie As String = Nothing
         If ComboBox2.SelectedItem IsNot Nothing Then
-            staysave = ComboBox2.SelectedItem.ToString()
+            personneChoisie = ComboBox2.SelectedItem.ToString()
         End If
 
         If ComboBox1.Items.Count = 0 Or ComboBox2.Items.Count = 0 Then
@@ -150,11 +150,11 @@ Partial Public Class Form1
         ComboBox4.Visible = False
         Dim n As Integer
         For n = 0 To (ComboBox2.Items.Count - 1) Step 1
-            Dim traval As String = ComboBox2.Items(n).ToString()
+            Dim personne As String = ComboBox2.Items(n).ToString()
             ' Only persons running this job are stopped; the others are left as they are.
-            If lireINI("boutonstop", ComboBox8.Text & traval & ComboBox1.Text) <> "vrai" Then Continue For
-            ' Moving the selection makes ComboBox2 name job n for boutonstoptous, which takes no
-            ' job argument.
+            If lireINI("boutonstop", ComboBox8.Text & personne & ComboBox1.Text) <> "vrai" Then Continue For
+            ' Moving the selection makes ComboBox2 name person n for boutonstoptous, which takes no
+            ' person argument.
             ComboBox2.SelectedIndex = n
 
 
@@ -165,27 +165,27 @@ Partial Public Class Form1
 
 
 
-            Dim lsecond As String
+            Dim total As String
 
             ' Read after boutonstoptous, so it holds the total that call left. Both htot1 and
             ' htot2 receive it.
-            lsecond = Label3.Text
-            If lsecond = "" Then
-                lsecond = "00:00:00"
+            total = Label3.Text
+            If total = "" Then
+                total = "00:00:00"
             End If
 
-            ecrireINI("boutonstop", ComboBox8.Text & traval & ComboBox1.Text, "faux")
+            ecrireINI("boutonstop", ComboBox8.Text & personne & ComboBox1.Text, "faux")
 
-            ecrireINI("htot1", ComboBox8.Text & traval & ComboBox1.Text, lsecond)
-            ecrireINI("htot2", ComboBox8.Text & traval & ComboBox1.Text, lsecond)
+            ecrireINI("htot1", ComboBox8.Text & personne & ComboBox1.Text, total)
+            ecrireINI("htot2", ComboBox8.Text & personne & ComboBox1.Text, total)
 
             Button1.BackColor = Color.DodgerBlue
             Button1.Text = "Start individuel"
 
         Next n
 
-        If staysave IsNot Nothing Then
-            ComboBox2.SelectedItem = staysave
+        If personneChoisie IsNot Nothing Then
+            ComboBox2.SelectedItem = personneChoisie
         End If
 
         ComboBox2.Visible = True
@@ -199,21 +199,21 @@ Partial Public Class Form1
 
     Private Sub Button15_Click_1(sender As Object, e As EventArgs) Handles Button15.Click
 
-        Dim staysave As String = Nothing
+        Dim personneChoisie As String = Nothing
         If ComboBox2.SelectedItem IsNot Nothing Then
-            staysave = ComboBox2.SelectedItem.ToString()
+            personneChoisie = ComboBox2.SelectedItem.ToString()
         End If
         ComboBox2.Visible = False
         ComboBox4.Visible = False
 
         For n As Integer = 0 To (ComboBox2.Items.Count() - 1) Step 1
-            Dim i As String = ComboBox2.Items(n).ToString()
-            Dim BP As String
+            Dim personne As String = ComboBox2.Items(n).ToString()
+            Dim boutonstop As String
 
-            BP = lireINI("boutonstop", ComboBox8.Text & i & ComboBox1.Text)
+            boutonstop = lireINI("boutonstop", ComboBox8.Text & personne & ComboBox1.Text)
 
-            ' Jobs already running are skipped, so their start stamps are not overwritten.
-            If BP = "vrai" Then
+            ' Persons already running the job are skipped, so their start stamps are not overwritten.
+            If boutonstop = "vrai" Then
                 Continue For
             End If
 
@@ -225,13 +225,13 @@ Partial Public Class Form1
             TextBox3.Text = DateTime.Now.ToString("dd/MM/yyyy")
             TextBox6.Text = DateTime.Now.ToString("HH:mm:ss")
 
-            ecrireINI("boutonstop", ComboBox8.Text & i & ComboBox1.Text, "vrai")
-            ecrireINI("heured1", ComboBox8.Text & i & ComboBox1.Text, TextBox1.Text)
-            ecrireINI("heured3", ComboBox8.Text & i & ComboBox1.Text, TextBox6.Text)
-            ecrireINI("dated1", ComboBox8.Text & i & ComboBox1.Text, TextBox3.Text)
+            ecrireINI("boutonstop", ComboBox8.Text & personne & ComboBox1.Text, "vrai")
+            ecrireINI("heured1", ComboBox8.Text & personne & ComboBox1.Text, TextBox1.Text)
+            ecrireINI("heured3", ComboBox8.Text & personne & ComboBox1.Text, TextBox6.Text)
+            ecrireINI("dated1", ComboBox8.Text & personne & ComboBox1.Text, TextBox3.Text)
             ' heured1d is what boutonstarttous reads back as the start stamp. It gets the same
             ' string as heured1.
-            ecrireINI("heured1d", ComboBox8.Text & i & ComboBox1.Text, TextBox1.Text)
+            ecrireINI("heured1d", ComboBox8.Text & personne & ComboBox1.Text, TextBox1.Text)
 
 
             Button1.BackColor = Color.Lime
@@ -242,8 +242,8 @@ Partial Public Class Form1
         ComboBox2.Visible = True
         ComboBox4.Visible = True
 
-        If staysave IsNot Nothing Then
-            ComboBox2.SelectedItem = staysave
+        If personneChoisie IsNot Nothing Then
+            ComboBox2.SelectedItem = personneChoisie
         End If
 
     End Sub

@@ -38,9 +38,9 @@ Partial Public Class Form1
 
         TextBox4.Text = Date.Now.ToString("dd/MM/yyyy")
 
-        Dim test As String = lireINI("boutonstop", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
+        Dim boutonstop As String = lireINI("boutonstop", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
 
-        If test = "vrai" Then
+        If boutonstop = "vrai" Then
             heure2 = TimeSpan.Parse(Date.Now.ToString("HH:mm:ss"))
         Else
             heure2 = TimeSpan.Parse(TextBox7.Text)
@@ -74,7 +74,7 @@ Partial Public Class Form1
             a = DateDiff("d", debut, finn, vbSunday)
             b = Format(CDate(TextBox3.Text), "dddd")
 
-            If test = "vrai" Then
+            If boutonstop = "vrai" Then
                 c = Format(Date.Now.Date, "dddd")
             Else
                 c = Format(CDate(TextBox4.Text), "dddd")
@@ -291,8 +291,8 @@ Partial Public Class Form1
 
             ElseIf a > 0 Then
 
-                test = lireINI("boutonstop", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
-                If test = "vrai" Then
+                boutonstop = lireINI("boutonstop", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
+                If boutonstop = "vrai" Then
                     fin = Date.Now.ToString("dd/MM/yyyy")
                 Else
                     fin = CDate(TextBox4.Text)

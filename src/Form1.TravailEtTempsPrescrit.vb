@@ -28,7 +28,7 @@ Partial Public Class Form1
         TextBox1.Text = lireheure1
         Dim lireheure2 = lireINI("heured2", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
         TextBox2.Text = lireheure2
-        Dim heureboutons As String
+        Dim boutonstop As String
         Dim lireheure3 = lireINI("heured3", ComboBox8.Text + ComboBox2.Text + ComboBox1.Text)
         TextBox6.Text = lireheure3
         ' A missing saved time shows the current time, and nothing is written back here.
@@ -59,8 +59,8 @@ Partial Public Class Form1
         ' The first item whose boutonstop is "vrai" becomes the selection and the button shows
         ' Stop. If no item has it, the button is left on Start.
         For i As Integer = 0 To ComboBox1.Items.Count - 1
-            heureboutons = lireINI("boutonstop", ComboBox8.Text + ComboBox2.Text & ComboBox1.Items(i))
-            If heureboutons = "vrai" Then
+            boutonstop = lireINI("boutonstop", ComboBox8.Text + ComboBox2.Text & ComboBox1.Items(i))
+            If boutonstop = "vrai" Then
                 Button1.Text = "Stop individuel"
                 Button1.BackColor = Color.Lime
                 ComboBox1.Text = ComboBox1.Items(i)
