@@ -483,12 +483,12 @@ Partial Public Class Form1
                 ComboBox4.Items.Add(liste(i).ToShortDateString())
             Next
 
-            ' The test at 450 uses the same key and runs later, so when no value is stored the
+            ' The test below uses the same key and runs later, so when no value is stored the
             ' colon form set there is what stays in TextBox7.
             If lireINI("heured4", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text) = "" Then
                 TextBox7.Text = DateTime.Now.ToString("HH/mm/ss")
             End If
-        ' Same condition as at 457, which sets the same value again.
+        ' Same condition as below, which sets the same value again.
         If lireINI("dated2", ComboBox8.Text & ComboBox2.Text & ComboBox1.Text) = "" Then
             TextBox4.Text = DateTime.Now.ToString("dd/MM/yyyy")
         End If
