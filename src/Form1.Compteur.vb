@@ -28,7 +28,7 @@ Partial Public Class Form1
                 jourFerie = 1
             End If
         Next
-        Dim jour As String = Format(DateTime.Now.Date, "dddd").ToString
+        Dim jour As String = Format(DateTime.Now.Date, "dddd")
         Dim demiJourneeTravaillee As Integer = 1
         If ComboBox2.Text <> "" Then
             ' ComboBox2 must have a selected item whenever its text is not empty, because
@@ -309,7 +309,7 @@ Partial Public Class Form1
                     Dim heures As Single
                     Dim minutes As Single
                     Dim secondes As Single
-                    texteTotal = Label3.Text.ToString
+                    texteTotal = Label3.Text
 
                     ' Label3.Text is split the same way as result1jour above, so it must use the
                     ' same [d.]hh:mm:ss layout.
@@ -539,7 +539,7 @@ Partial Public Class Form1
                     Dim heures As Single
                     Dim minutes As Single
                     Dim secondes As Single
-                    texteTotal = Label3.Text.ToString
+                    texteTotal = Label3.Text
 
                     If Len(texteTotal) = 10 Then
                         t1 = texteTotal.Substring(texteTotal.Length - 10, 1)

@@ -17,7 +17,7 @@ Partial Public Class Form1
     ''' number.
     ''' </summary>
     Private Sub notemaxi_TextChanged(sender As System.Object, e As System.EventArgs) Handles notemaxi.TextChanged
-        ecrireINI("notemaximum", "notemaximum", CStr(Me.notemaxi.Text))
+        ecrireINI("notemaximum", "notemaximum", Me.notemaxi.Text)
     End Sub
 
     Private Sub ComboBox7_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged

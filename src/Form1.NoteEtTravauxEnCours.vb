@@ -19,7 +19,7 @@ Partial Public Class Form1
                     bareme = 120
                 End If
                 val2 = result1jour2.TotalSeconds
-                val3 = TimeSpan.Parse(TextBox13.Text.ToString).TotalSeconds
+                val3 = TimeSpan.Parse(TextBox13.Text).TotalSeconds
                 temps1 = val2 - val3
                 ' Overrun as a percentage of the target. A target of 1000 s and a time of 1310 s
                 ' give 31.
@@ -221,7 +221,7 @@ Partial Public Class Form1
             temps1jour()
 
             Dim txt As String
-            txt = Label3.Text.ToString
+            txt = Label3.Text
             Dim str_b As String
             If Len(txt) = 10 Then
                 str_b = txt.Substring(txt.Length - 10, 1)
@@ -374,7 +374,7 @@ Partial Public Class Form1
                     bareme = 120
                 End If
                 val2 = result1jour2.TotalSeconds
-                val3 = TimeSpan.Parse(TextBox13.Text.ToString).TotalSeconds
+                val3 = TimeSpan.Parse(TextBox13.Text).TotalSeconds
                 temps1 = val2 - val3
                 poucentage1 = (temps1 / val3) * 100
                 If temps1 < 0 Or temps1 = 0 Then
