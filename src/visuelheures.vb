@@ -127,8 +127,8 @@ Public Class visuelheures
                         ' compteur, so the row colours keep alternating.
                         If item.SubItems.Count < 4 Then Continue For
 
-                        Dim timeValue As String = item.SubItems(0).Text.Trim()
-                        Dim etatValue As String = item.SubItems(1).Text.Trim()
+                        Dim etatValue As String = item.SubItems(0).Text.Trim()
+                        Dim tempsValue As String = item.SubItems(1).Text.Trim()
                         Dim noteValue As String = item.SubItems(2).Text.Trim()
                         Dim personneValue As String = item.SubItems(3).Text.Trim()
 
@@ -136,8 +136,8 @@ Public Class visuelheures
                         ' grey, and so on.
                         Dim rowColor As BaseColor = If(compteur Mod 2 = 0, New BaseColor(245, 245, 245), BaseColor.WHITE)
 
-                        Dim cell1 As New iTextSharp.text.pdf.PdfPCell(New Phrase(timeValue, normalFont))
-                        Dim cell2 As New iTextSharp.text.pdf.PdfPCell(New Phrase(etatValue, normalFont))
+                        Dim cell1 As New iTextSharp.text.pdf.PdfPCell(New Phrase(etatValue, normalFont))
+                        Dim cell2 As New iTextSharp.text.pdf.PdfPCell(New Phrase(tempsValue, normalFont))
                         Dim cell3 As New iTextSharp.text.pdf.PdfPCell(New Phrase(noteValue, normalFont))
                         Dim cell4 As New iTextSharp.text.pdf.PdfPCell(New Phrase(personneValue, normalFont))
 
